@@ -347,6 +347,8 @@ Partial Public Class mFrmDENP_GET
         Call subHead_Disp_担当者()
         '⑦伝票番号を表示
         Call subHead_Disp_伝票番号()
+        '⑧禁止日付(売上・仕入のLock月)を取得
+        Call FncHead_Disp_禁止日付()
 
     End Sub
 
