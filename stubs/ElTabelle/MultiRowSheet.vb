@@ -69,7 +69,7 @@ Namespace GrapeCity.Win.ElTabelle
             Set(ByVal value As TemplateData)
                 mData = value
                 ColumnHeaders.Cells.Clear()
-                For Each t As TemplateCell In mData.Cells
+                For Each t As TemplateCell In mData.Headers
                     ColumnHeaders.Cells.Add(New HeaderCell(Me, t))
                 Next
                 Invalidate()
@@ -270,7 +270,7 @@ Namespace GrapeCity.Win.ElTabelle
             Dim g As Graphics = e.Graphics
             g.Clear(BackColor)
             If mData IsNot Nothing Then
-                For Each h As HeaderCell In ColumnHeaders.Cells
+                For Each h As HeaderCell In ColumnHeaders.Cells.Where(Function(c) c.Template.Width > 0)
                     Dim r As Rectangle = CellRect(h.Template, 1)
                     g.FillRectangle(SystemBrushes.Control, r)
                     g.DrawRectangle(SystemPens.ControlDark, r.X, r.Y, r.Width - 1, r.Height - 1)

@@ -6,17 +6,23 @@ Namespace GrapeCity.Win.ElTabelle
 
     ' Template text (UTF-8): one line per cell of a record, "row,column,key,width,align,caption".
     ' row is the line inside the record (0 or 1), width is in pixels, align is L, C or R, and caption
-    ' is the default heading of the column header above the cell. Blank lines and lines starting
-    ' with # are skipped.
+    ' is the default heading of the column header above the cell. A header row may instead have
+    ' header cells of its own widths, one line each: "H,row,column,width,caption". Blank lines and
+    ' lines starting with # are skipped.
     Public Class TemplateData
         Friend ReadOnly Cells As New List(Of TemplateCell)
+        Friend ReadOnly Headers As New List(Of TemplateCell)
 
         Public Sub New(ByVal stream As Stream)
             ' The stream belongs to the caller, so the reader is not disposed.
             Dim reader As New StreamReader(stream, Encoding.UTF8)
             Dim line As String = reader.ReadLine()
             Do While line IsNot Nothing
-                If line.Trim() <> "" AndAlso Not line.StartsWith("#") Then
+                If line.StartsWith("H,") Then
+                    Dim f() As String = line.Split(New Char() {","c}, 5)
+                    Headers.Add(New TemplateCell With {
+                        .Row = CInt(f(1)), .Column = CInt(f(2)), .Key = "", .Width = CInt(f(3)), .Caption = f(4)})
+                ElseIf line.Trim() <> "" AndAlso Not line.StartsWith("#") Then
                     Dim f() As String = line.Split(New Char() {","c}, 6)
                     Cells.Add(New TemplateCell With {
                         .Row = CInt(f(0)), .Column = CInt(f(1)), .Key = f(2).Trim(), .Width = CInt(f(3)),
@@ -25,12 +31,18 @@ Namespace GrapeCity.Win.ElTabelle
                 line = reader.ReadLine()
             Loop
 
-            Cells.Sort(Function(a, b) If(a.Row <> b.Row, a.Row - b.Row, a.Column - b.Column))
+            Place(Cells)
+            Headers.AddRange(Cells.Where(Function(c) Not Headers.Exists(Function(h) h.Row = c.Row)).ToList())
+            Place(Headers)
+        End Sub
+
+        Private Shared Sub Place(ByVal list As List(Of TemplateCell))
+            list.Sort(Function(a, b) If(a.Row <> b.Row, a.Row - b.Row, a.Column - b.Column))
             Dim left As Integer = 0
-            For i As Integer = 0 To Cells.Count - 1
-                If i > 0 AndAlso Cells(i).Row <> Cells(i - 1).Row Then left = 0
-                Cells(i).Left = left
-                left += Cells(i).Width
+            For i As Integer = 0 To list.Count - 1
+                If i > 0 AndAlso list(i).Row <> list(i - 1).Row Then left = 0
+                list(i).Left = left
+                left += list(i).Width
             Next
         End Sub
 
