@@ -105,11 +105,16 @@ Namespace NnsTextBox
             MyBase.OnKeyPress(e)
         End Sub
 
-        ' The form's own KeyDown handlers run first: they mark Enter before the LostFocus that
-        ' follows the move.
+        ' Tab reaches KeyDown as well, since the form's handlers look for it beside Enter.
+        Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
+            Return keyData = Keys.Tab OrElse MyBase.IsInputKey(keyData)
+        End Function
+
+        ' The form's own KeyDown handlers run first: they mark Enter or Tab before the LostFocus
+        ' that follows the move.
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
-            If e.KeyCode = Keys.Enter AndAlso NnsNextFocus AndAlso Not e.Handled Then
+            If Not e.Handled AndAlso (e.KeyData = Keys.Tab OrElse e.KeyCode = Keys.Enter AndAlso NnsNextFocus) Then
                 e.SuppressKeyPress = True
                 FindForm().SelectNextControl(Me, True, True, True, True)
             End If
