@@ -41,13 +41,16 @@ Namespace NnsTextBox
         Public Property NnsSelAll As Boolean
         Public Property Nnsﾏｲﾅｽ As Boolean
 
-        ' The check comes first so that the form's LostFocus handlers read the new NnsErrValue.
+        ' The check comes first so that the form's LostFocus handlers read the new NnsErrValue. A bad
+        ' value is said once the focus has moved on, and then the focus comes back to the box.
         Protected Overrides Sub OnLostFocus(e As EventArgs)
             If NnsExitCheck AndAlso NnsExitCheckSh Then
                 NnsErrValue = Not IsValueGood()
                 If NnsErrValue Then
-                    MsgBox(NnsMsg)
-                    BeginInvoke(New MethodInvoker(Sub() Focus()))
+                    BeginInvoke(New MethodInvoker(Sub()
+                                                      MsgBox(NnsMsg)
+                                                      Focus()
+                                                  End Sub))
                 End If
             End If
             MyBase.OnLostFocus(e)
