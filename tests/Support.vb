@@ -263,9 +263,10 @@ Friend Class Screen
     ''' <summary>A mouse click on the grid, on record mrow (its first row) at x.</summary>
     Public Sub Click(mrow As Integer, x As Integer, Optional clicks As Integer = 1)
         Dim e As New MouseEventArgs(MouseButtons.Left, clicks, x, 41 + mrow * 40 + 5, 0)
-        Ui.Raise(Grid, "OnMouseDown", e)
-        Ui.Raise(Grid, "OnMouseUp", e)
-        Ui.Raise(Grid, If(clicks = 1, "OnMouseClick", "OnMouseDoubleClick"), e)
+        Dim sheet As MultiRowSheet = Grid
+        For Each method As String In {"OnMouseDown", "OnMouseUp", If(clicks = 1, "OnMouseClick", "OnMouseDoubleClick")}
+            If Not sheet.IsDisposed Then Ui.Raise(sheet, method, e)   ' a choice closes the screen
+        Next
     End Sub
 
     ''' <summary>F11 with its messages answered; returns the message boxes it showed.</summary>
