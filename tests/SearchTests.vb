@@ -49,6 +49,12 @@ Public Class SearchTests
         Db.Insert("KMF", "KAISYA", 1, "CD", 5002L, "CCD", 778L, "NM", "佐藤次郎")
     End Sub
 
+    ''' <summary>The name each kind gives its slip above (the moves and 81 name the kind as the label settings do).</summary>
+    Private Shared ReadOnly KindNames() As String = {"仕入（単品）", "売上", "仕入", "移動店間", "振替部門", "振替(－)", "振替(＋)", "通常棚卸", "発注(伝票)", "売掛入金", "買掛支払", "取置", "経費伝票", "商品組替"}
+
+    ''' <summary>The name beside the slip's supplier or customer code, where the kind shows one.</summary>
+    Private Shared ReadOnly SubNames() As String = {"東京商事", "鈴木一郎", "東京商事", Nothing, Nothing, Nothing, Nothing, Nothing, "東京商事", "鈴木一郎", Nothing, "鈴木一郎", Nothing, Nothing}
+
     <Theory>
     <InlineData(0)> <InlineData(1)> <InlineData(2)> <InlineData(3)> <InlineData(4)> <InlineData(5)> <InlineData(6)>
     <InlineData(7)> <InlineData(8)> <InlineData(9)> <InlineData(10)> <InlineData(11)> <InlineData(12)> <InlineData(13)>
@@ -72,6 +78,8 @@ Public Class SearchTests
                    Assert.Equal(Format(Date.Today, "yyyy/MM/dd"), s.Cell(0, "SDATE"))
                    Assert.Equal("山田太郎", s.Cell(0, "TANTONM"))
                    Assert.Equal("本店", s.Cell(0, If(index = 8, "KOSU", "TENPONM")))   ' the order file shows the store there
+                   Assert.Equal(KindNames(index), s.Cell(0, "KUBNNM"))
+                   If SubNames(index) IsNot Nothing Then Assert.Equal(SubNames(index), s.Cell(0, "SUBNM"))
                    Assert.Equal("抽出件数は 1件です。", s.Panel.mcntFPstrMsg)
                End Sub)
     End Sub
