@@ -2,9 +2,7 @@
 Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
-Imports cntFkeyPanel86
 Imports GrapeCity.Win.ElTabelle
-Imports NnsTextBox
 Imports Npgsql
 Imports Xunit
 
@@ -183,8 +181,6 @@ End Module
 ''' <summary>The screen as the program starts it, and the parts of it that a user touches.</summary>
 Friend Class Screen
     Public ReadOnly Form As mFrmDENP_GET
-
-    Public Const Today As Integer = 0
 
     ''' <summary>
     ''' Starts the screen in mode 0, or as the dialog of a calling program (mode 1 hands over the

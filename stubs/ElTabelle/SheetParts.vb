@@ -40,11 +40,10 @@ Namespace GrapeCity.Win.ElTabelle
     End Class
 
     Public Class MCellNotifyEventArgs
-        Inherits EventArgs
-        Public ReadOnly Property Position As MPosition
+        Inherits MClickEventArgs
 
         Public Sub New(ByVal position As MPosition)
-            Me.Position = position
+            MyBase.New(position)
         End Sub
     End Class
 
