@@ -596,7 +596,7 @@ Partial Public Class mFrmDENP_GET
         drw_TANTO = gdtbTANTO.Rows(cboTanto_F.SelectedIndex())
         cboTanto_F.Width = 20
 
-        txtTANTO_F.Text = Format(CInt(drw_TANTO.Item("CD")), "#############0")
+        txtTANTO_F.Text = Format(CLng(drw_TANTO.Item("CD")), "#############0")
         lblTANTO_F_Nm.Text = drw_TANTO.Item("NM")
 
         txtTANTO_T.Focus()
@@ -620,7 +620,7 @@ Partial Public Class mFrmDENP_GET
         drw_TANTO = gdtbTANTO.Rows(cboTanto_T.SelectedIndex())
         cboTanto_T.Width = 20
 
-        txtTANTO_T.Text = Format(CInt(drw_TANTO.Item("CD")), "############0")
+        txtTANTO_T.Text = Format(CLng(drw_TANTO.Item("CD")), "############0")
         lblTANTO_T_Nm.Text = drw_TANTO.Item("NM")
         If CLng(txtTANTO_F.Text) > CLng(txtTANTO_T.Text) Then
             gobjCommDB.FncGET_MSG(0, 16)     ''(-16) " " & lblTANTO.Text & "の"

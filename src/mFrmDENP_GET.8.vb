@@ -377,13 +377,13 @@ Partial Public Class mFrmDENP_GET
                         ' The combo index is the position among rows whose MAIN is 9. mintNo2
                         ' starts at -1 so the first match counts as 0 and lines up with
                         ' SelectedIndex 0.
-                        For i = 1 To mintMainMax
+                        For i = 0 To mintMainMax
 
                             drDr = gdtbSNAME.Rows.Item(i)
                             If CInt(drDr("MAIN")) = 9 Then  'その他の場合（客層）
                                 mintNo2 = mintNo2 + 1
                                 If mintNo2 = mintCb_Now Then
-                                    txtCond1_F.Text = Format(CInt(drDr("SUB")), "#########0")
+                                    txtCond1_F.Text = Format(CLng(drDr("SUB")), "#########0")
                                     lblCond1_F_Nm.Text = CStr(drDr("NM"))
                                     Exit For
                                 End If
@@ -401,13 +401,13 @@ Partial Public Class mFrmDENP_GET
 
                         ' Same counting as the MAIN = 9 case, but over rows whose MAIN is 10, to
                         ' match the list built by subCond1_SName10_FT_Set.
-                        For i = 1 To mintMainMax
+                        For i = 0 To mintMainMax
 
                             drDr = gdtbSNAME.Rows.Item(i)
                             If CInt(drDr("MAIN")) = 10 Then  'その他の場合（担当者）
                                 mintNo2 = mintNo2 + 1
                                 If mintNo2 = mintCb_Now Then
-                                    txtCond1_F.Text = Format(CInt(drDr("SUB")), "#########0")
+                                    txtCond1_F.Text = Format(CLng(drDr("SUB")), "#########0")
                                     lblCond1_F_Nm.Text = CStr(drDr("NM"))
                                     Exit For
                                 End If
@@ -474,13 +474,13 @@ Partial Public Class mFrmDENP_GET
                         mintCb_Now = cboCond1_T.SelectedIndex
                         mintNo2 = -1
 
-                        For i = 1 To mintMainMax
+                        For i = 0 To mintMainMax
 
                             drDr = gdtbSNAME.Rows.Item(i)
                             If CInt(drDr("MAIN")) = 9 Then  'その他の場合（客層）
                                 mintNo2 = mintNo2 + 1
                                 If mintNo2 = mintCb_Now Then
-                                    txtCond1_T.Text = Format(CInt(drDr("SUB")), "#########0")
+                                    txtCond1_T.Text = Format(CLng(drDr("SUB")), "#########0")
                                     lblCond1_T_Nm.Text = CStr(drDr("NM"))
                                     Exit For
                                 End If
@@ -494,13 +494,13 @@ Partial Public Class mFrmDENP_GET
                         mintCb_Now = cboCond1_T.SelectedIndex
                         mintNo2 = -1
 
-                        For i = 1 To mintMainMax
+                        For i = 0 To mintMainMax
 
                             drDr = gdtbSNAME.Rows.Item(i)
                             If CInt(drDr("MAIN")) = 10 Then  'その他の場合（担当者）
                                 mintNo2 = mintNo2 + 1
                                 If mintNo2 = mintCb_Now Then
-                                    txtCond1_T.Text = Format(CInt(drDr("SUB")), "#########0")
+                                    txtCond1_T.Text = Format(CLng(drDr("SUB")), "#########0")
                                     lblCond1_T_Nm.Text = CStr(drDr("NM"))
                                     Exit For
                                 End If

@@ -183,6 +183,43 @@ Public Class CriteriaTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TheStaffDropDownsGiveCodesBeyondTheIntegerRange()
+        Ui.Run(Sub()
+                   Masters()
+                   Db.Insert("TANTO", "KAISYA", 1, "CD", 10000000000L, "NM", "長番号担当")
+                   Dim s As New Screen(0)
+                   s.Pick(2)
+                   For Each pick As String() In {New String() {"cboTanto_F", "txtTANTO_F"}, New String() {"cboTanto_T", "txtTANTO_T"}}
+                       Dim combo As ComboBox = s.Find(Of ComboBox)(pick(0))
+                       combo.SelectedIndex = 2
+                       Ui.Raise(combo, "OnSelectionChangeCommitted", EventArgs.Empty)
+                       Assert.Equal("10000000000", s.Box(pick(1)).Text)
+                   Next
+                   Assert.Equal("長番号担当", s.Find(Of Label)("lblTANTO_T_Nm").Text)
+               End Sub)
+    End Sub
+
+    ''' <summary>振替(－) lists the names of MAIN 9 and 振替(＋) those of MAIN 10, each the first rows of the names; codes go beyond the Integer range.</summary>
+    <Theory>
+    <InlineData(5, 9)> <InlineData(6, 10)>
+    Public Sub TheTransferNameDropDownsFillTheCodeOfThePickedName(index As Integer, main As Integer)
+        Ui.Run(Sub()
+                   Db.Insert("SNAME", "KAISYA", 1, "MAIN", main, "SUB", 1L, "NM", "一番目")
+                   Db.Insert("SNAME", "KAISYA", 1, "MAIN", main, "SUB", 3000000000L, "NM", "二番目")
+                   Dim s As New Screen(0)
+                   s.Pick(index)
+                   For Each pick As String() In {New String() {"cboCond1_F", "0", "txtCond1_F", "1", "lblCond1_F_Nm", "一番目"},
+                                                 New String() {"cboCond1_T", "1", "txtCond1_T", "3000000000", "lblCond1_T_Nm", "二番目"}}
+                       Dim combo As ComboBox = s.Find(Of ComboBox)(pick(0))
+                       combo.SelectedIndex = CInt(pick(1))
+                       Ui.Raise(combo, "OnSelectionChangeCommitted", EventArgs.Empty)
+                       Assert.Equal(pick(3), s.Box(pick(2)).Text)
+                       Assert.Equal(pick(5), s.Find(Of Label)(pick(4)).Text)
+                   Next
+               End Sub)
+    End Sub
+
     <Theory>
     <InlineData(37, "SIRLOCK", "仕入の締め済み月です。入力できません。")>
     <InlineData(35, "URILOCK", "売上の締め済み月です。入力できません。")>
