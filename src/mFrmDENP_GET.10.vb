@@ -374,7 +374,7 @@ Partial Public Class mFrmDENP_GET
 
         ' A nonzero from value is copied into the to box only when Enter or Tab armed the copy;
         ' the flag is always cleared so leaving by mouse does not copy.
-        If mblnFromTo AndAlso CInt(txtDENP_F.Text) <> 0 Then
+        If mblnFromTo AndAlso Val(txtDENP_F.Text) <> 0 Then
             txtDENP_T.Text = txtDENP_F.Text
         End If
         mblnFromTo = False

@@ -246,7 +246,7 @@ Partial Public Class mFrmDENP_GET
             mblnChk_Cancel = True
         End If
         If mblnFromTo Then
-            If CInt(txtTenpo_F.Text) <> 0 Then
+            If Val(txtTenpo_F.Text) <> 0 Then
                 txtTenpo_T.Text = txtTenpo_F.Text
                 lblTENPO_T_Nm.Text = lblTENPO_F_Nm.Text
             End If
@@ -474,7 +474,7 @@ Partial Public Class mFrmDENP_GET
         End If
 
         If mblnFromTo Then
-            If CInt(txtTANTO_F.Text) <> 0 Then
+            If Val(txtTANTO_F.Text) <> 0 Then
                 txtTANTO_T.Text = txtTANTO_F.Text
                 lblTANTO_T_Nm.Text = lblTANTO_F_Nm.Text
             End If

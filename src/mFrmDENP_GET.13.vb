@@ -58,7 +58,7 @@ Partial Public Class mFrmDENP_GET
         If mblnFromTo = True Then
             ' The digits are reformatted as 0000/00/00 so IsDate accepts only a real calendar
             ' date; for example, 20040230 becomes "2004/02/30" and is not copied.
-            If IsDate(Format(CInt(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")) Then
+            If IsDate(Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")) Then
                 txtSDate_T.Text = txtSDate_F.Text
             End If
         End If
@@ -173,7 +173,7 @@ Partial Public Class mFrmDENP_GET
         'FROM期間入力後TAB押して期間TOまで入力されない場合自動で入れる処理
         If mblnFromTo = True Then
             ' Only a real calendar date is copied into the To field.
-            If IsDate(Format(CInt(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")) Then
+            If IsDate(Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")) Then
                 txtDDate_T.Text = txtDDate_F.Text
             End If
         End If
@@ -241,7 +241,7 @@ Partial Public Class mFrmDENP_GET
     Private Sub txtHTNO_F_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHTNO_F.LostFocus
         If mblnFromTo = True Then
             ' A From value of 0 is not copied, so the To field keeps its current value.
-            If CInt(txtHTNO_F.Text) <> 0 Then
+            If Val(txtHTNO_F.Text) <> 0 Then
                 txtHTNO_T.Text = txtHTNO_F.Text
             End If
         End If

@@ -555,8 +555,8 @@ Partial Public Class mFrmDENP_GET
                     ' Slashes are stripped and put back, so both "yyyyMMdd" digits and
                     ' "yyyy/MM/dd" text come out as "yyyy/MM/dd" before the date check. For
                     ' example, eight digits abcdefgh become "abcd/ef/gh".
-                    If IsDate(Format(CInt(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")) Then
-                        txtSDate_F.Text = Format(Format(CInt(Replace(txtSDate_F.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")) Then
+                        txtSDate_F.Text = Format(Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00"), "")
                     Else
                         ' If the typed text is not a date, the field falls back to gintSTART_Date
                         ' in the same layout. gintSTART_Date must therefore hold yyyyMMdd digits
@@ -571,8 +571,8 @@ Partial Public Class mFrmDENP_GET
                 Case 82   'a'処理日付(終了)用
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 440
-                    If IsDate(Format(CInt(Replace(txtSDate_T.Text, "/", "")), "0000/00/00")) Then
-                        txtSDate_T.Text = Format(Format(CInt(Replace(txtSDate_T.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txtSDate_T.Text, "/", "")), "0000/00/00")) Then
+                        txtSDate_T.Text = Format(Format(Val(Replace(txtSDate_T.Text, "/", "")), "0000/00/00"), "")
                     Else
                         txtSDate_T.Text = Format(gintSTART_Date, "0000/00/00")
                     End If
@@ -582,8 +582,8 @@ Partial Public Class mFrmDENP_GET
                 Case 83   'a'伝票日付(開始)用
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 305 + 147
-                    If IsDate(Format(CInt(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")) Then
-                        txtDDate_F.Text = Format(Format(CInt(Replace(txtDDate_F.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")) Then
+                        txtDDate_F.Text = Format(Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00"), "")
                     Else
                         txtDDate_F.Text = Format(gintSTART_Date, "0000/00/00")
                     End If
@@ -593,8 +593,8 @@ Partial Public Class mFrmDENP_GET
                 Case 84   'a'伝票日付(終了)用
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 305 + 259
-                    If IsDate(Format(CInt(Replace(txtDDate_T.Text, "/", "")), "0000/00/00")) Then
-                        txtDDate_T.Text = Format(Format(CInt(Replace(txtDDate_T.Text, "/", "")), "0000/00/00"), "")
+                    If IsDate(Format(Val(Replace(txtDDate_T.Text, "/", "")), "0000/00/00")) Then
+                        txtDDate_T.Text = Format(Format(Val(Replace(txtDDate_T.Text, "/", "")), "0000/00/00"), "")
                     Else
                         txtDDate_T.Text = Format(gintSTART_Date, "0000/00/00")
                     End If

@@ -101,7 +101,7 @@ Partial Public Class mFrmDENP_GET
 
         ' AndAlso means the From text is converted only when the copy flag is set. A From of 0,
         ' the empty-field default, is never copied.
-        If mblnFromTo = True AndAlso CLng(txtCond1_F.Text) <> 0 Then
+        If mblnFromTo = True AndAlso Val(txtCond1_F.Text) <> 0 Then
             txtCond1_T.Text = txtCond1_F.Text
             lblCond1_T_Nm.Text = lblCond1_F_Nm.Text
         End If

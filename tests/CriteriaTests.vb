@@ -96,17 +96,24 @@ Public Class CriteriaTests
                    Masters()
                    Labels.Edit(Function(d)
                                    d.Xml店舗 = Labels.SetEntry(d.Xml店舗, 8, "1")
+                                   d.Xml担当者 = Labels.SetEntry(d.Xml担当者, 8, "1")
+                                   d.Xml伝票番号 = Labels.SetEntry(d.Xml伝票番号, 8, "1")
                                    Return d
                                End Function)
                    Dim s As New Screen(0)
                    s.Pick(2)
-                   Dim box As NnsTextBox.NnsTextBox = s.Box("txtTenpo_F")
-                   box.Focus()
-                   Ui.Pump()
-                   box.Text = "2"
-                   s.Press(Keys.Enter, box)
+                   ' A staff code beyond the Integer range is copied; a slip number that is no number is not.
+                   For Each entry As String() In {New String() {"txtTenpo_F", "2"}, New String() {"txtTANTO_F", "10000000000"}, New String() {"txtDENP_F", "abc"}}
+                       Dim box As NnsTextBox.NnsTextBox = s.Box(entry(0))
+                       box.Focus()
+                       Ui.Pump()
+                       box.Text = entry(1)
+                       Ui.Modal(Sub() s.Press(Keys.Enter, box))
+                   Next
                    Assert.Equal("2", s.Box("txtTenpo_T").Text)
                    Assert.Equal("駅前店", s.Find(Of Label)("lblTENPO_T_Nm").Text)
+                   Assert.Equal("10000000000", s.Box("txtTANTO_T").Text)
+                   Assert.Equal("99999999", s.Box("txtDENP_T").Text)
                End Sub)
     End Sub
 
@@ -125,6 +132,21 @@ Public Class CriteriaTests
                    Ui.Raise(calendar, "OnDateSelected", New DateRangeEventArgs(New Date(2024, 3, 5), New Date(2024, 3, 5)))
                    Assert.False(calendar.Visible)
                    Assert.Equal("2024/03/05", s.Box(name).Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HomeOnADateThatIsNoDateOpensTheCalendarAtTheStartDate()
+        Ui.Run(Sub()
+                   Dim s As New Screen(0)
+                   s.Pick(2)
+                   Dim box As NnsTextBox.NnsTextBox = s.Box("txtDDate_T")
+                   box.Focus()
+                   Ui.Pump()
+                   box.Text = "ab"
+                   s.Press(Keys.Home)
+                   Assert.True(s.Find(Of MonthCalendar)("mclDate").Visible)
+                   Assert.Equal(Format(Date.Today, "yyyy/MM/dd"), box.Text)
                End Sub)
     End Sub
 
