@@ -34,6 +34,12 @@ Partial Public Class mFrmDENP_GET
                     Call subXml_To_Array()
 
                 Catch objException
+                    ' A file that can't be read is logged, closed and replaced by the defaults,
+                    ' as a missing one is.
+                    If objStreamReader IsNot Nothing Then objStreamReader.Close()
+                    Call gobjCommDB.psbログ出力ERR(mstrPGMID, strXml_File, objException)
+                    System.IO.File.Delete(strXml_File)
+                    Call subLOCAL_XML_Get()
                 End Try
 
             End If
@@ -179,8 +185,8 @@ Partial Public Class mFrmDENP_GET
         End If
 
         ' This check must come after the expense-slip check, so that ij = 13 wins when both
-        ' entries are present.
-        If Me.Xml設定.XmlET_14 = "" Then
+        ' entries are present. 商品組替 takes list index 13, after 経費 at 12, so it needs 経費.
+        If Me.Xml設定.XmlET_14 = "" Or gbln経費伝票 = False Then
             gbln商品組替 = False
         Else
             gbln商品組替 = True

@@ -18,4 +18,30 @@ Public Class StartTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub LabelSettingsWithTheRegroupingKindButNotTheExpenseKindListNeither()
+        Ui.Run(Sub()
+                   Labels.Edit(Function(d)
+                                   d.XmlET_13 = ""
+                                   Return d
+                               End Function)
+                   Dim s As New Screen(0)
+                   Assert.Equal(12, s.Kinds.Items.Count)
+                   Assert.Equal("取置伝票", CStr(s.Kinds.Items(11)).TrimEnd())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ALabelSettingsFileThatCantBeReadIsLoggedAndReplacedByTheDefaults()
+        Ui.Run(Sub()
+                   IO.File.WriteAllText(Labels.File, "<XmlData><XmlET_01>")
+                   Labels.Edited = True
+                   Dim s As Screen = Nothing
+                   Dim added As String() = Ui.Logged(Sub() s = New Screen(0))
+                   Assert.Contains("DENP_GET_伝票検索.XML", Assert.Single(added))
+                   Assert.Equal(14, s.Kinds.Items.Count)
+                   Assert.Equal("売掛入金", CStr(s.Kinds.Items(9)).TrimEnd())
+               End Sub)
+    End Sub
+
 End Class

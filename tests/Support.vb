@@ -81,6 +81,14 @@ Friend NotInheritable Class Ui
         Return Modal(act, Sub(frm) frm.DialogResult = result)
     End Function
 
+    ''' <summary>The lines that an action adds to the screen's error log of today.</summary>
+    Public Shared Function Logged(act As Action) As String()
+        Dim log As String = IO.Path.Combine(Application.StartupPath, "LOG", "ERR_" & Format(Date.Today, "yyyyMMdd") & ".LOG")
+        Dim before As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log).Length, 0)
+        act()
+        Return IO.File.ReadAllLines(log).Skip(before).ToArray()
+    End Function
+
     ''' <summary>Raises one of a control's protected On... methods, as its window does.</summary>
     Public Shared Sub Raise(target As Control, method As String, e As EventArgs)
         Dim info As MethodInfo = target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing)
