@@ -174,7 +174,7 @@ Partial Public Class mFrmDENP_GET
             mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtTANTO_T.Text)
         End If
         '伝票
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
             mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)

@@ -76,7 +76,7 @@ Partial Public Class mFrmDENP_GET
             mstrSQL_Where &= "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             mstrSQL_Where &= "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
             mstrSQL_Where &= "       AND " & CInt(txtDENP_T.Text)
@@ -260,7 +260,7 @@ Partial Public Class mFrmDENP_GET
             mstrSQL_Where &= "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             ' In this list the slip number range filters SEQ.
             mstrSQL_Where &= "   AND A.SEQ  BETWEEN " & CInt(txtDENP_F.Text)

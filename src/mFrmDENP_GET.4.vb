@@ -63,8 +63,8 @@ Partial Public Class mFrmDENP_GET
     End Sub
 
     ''' <summary>
-    ''' Returns False when no rows match or the user declines the large result. The function leaves
-    ''' with the select key off in both cases.
+    ''' Returns False when the query fails (logged), no rows match or the user declines the large
+    ''' result. The function leaves with the select key off in the last two cases.
     ''' </summary>
     Private Function FncGet_Exec() As Boolean
 
@@ -80,7 +80,7 @@ Partial Public Class mFrmDENP_GET
         Me.Refresh()
 
         'SQL文実行
-        If FncSQL_DataTable_EXEC(mstrSQL) = False Then Return True
+        If FncSQL_DataTable_EXEC(mstrSQL) = False Then Return False
         ' The grid is emptied before the new result is drawn, so a declined or empty search shows
         ' no stale rows.
         mrsDENP.MaxMRows = 0

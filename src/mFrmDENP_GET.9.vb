@@ -106,7 +106,7 @@ POINT_04:
  
 POINT_05:
             '_/_/_ 2009/07/23 VB6.0 MOD BEGIN
-            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+            If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
             Else
                 mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
                 mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)
@@ -176,7 +176,7 @@ POINT_05:
             mstrSQL_FromH = mstrSQL_FromH & "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             mstrSQL_FromH = mstrSQL_FromH & "   AND Y.DENP  BETWEEN " & CInt(txtDENP_F.Text)
             mstrSQL_FromH = mstrSQL_FromH & "       AND " & CInt(txtDENP_T.Text)
@@ -295,7 +295,8 @@ POINT_05:
 	
     ''' <summary>
     ''' Runs one query per grid row and returns the part number of the first matching SITZM line
-    ''' (rownum = 1). It returns "" when nothing matches or the read fails.
+    ''' (rownum = 1). It returns "" when nothing matches or the read fails. A search by part number
+    ''' lists only slips with a line of that part number, which is returned without a query.
     ''' </summary>
     Private Function GetHINBAN(ByVal Row As DataRow) As String
         Dim drdMate As OracleDataReader
@@ -303,6 +304,7 @@ POINT_05:
         Dim sql As String = ""
 
         drdMate = Nothing
+        If Trim(txtHINBAN.Text) <> "" Then Return Trim(txtHINBAN.Text)
 
 
         sql = "select nvl(HINBAN, ' ') as HINBAN from SITZM"
@@ -448,7 +450,7 @@ POINT_05:
             mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_F.Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
             mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
             mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)

@@ -202,23 +202,25 @@ Public Class SearchTests
                End Sub)
     End Sub
 
+    ''' <summary>A caller's search that fails is no result either: the focus stays on the criteria.</summary>
     <Fact>
     Public Sub AFailingQueryIsLoggedWithItsSqlAndShowsNothing()
         Ui.Run(Sub()
-                   Dim log As String = IO.Path.Combine(Application.StartupPath, "LOG", "ERR_" & Format(Date.Today, "yyyyMMdd") & ".LOG")
-                   Dim before As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log).Length, 0)
                    Dim s As New Screen(0)
                    s.Pick(2)
                    Db.Exec("ALTER TABLE SITZT RENAME TO SITZT_AWAY")
+                   Dim caller As Screen = Nothing
+                   Dim added As String()
                    Try
-                       Assert.Empty(s.Search())
+                       added = Ui.Logged(Sub() Assert.Empty(s.Search()))
+                       caller = New Screen(1, 37)
                    Finally
                        Db.Exec("ALTER TABLE SITZT_AWAY RENAME TO SITZT")
                    End Try
-                   Dim added As String() = IO.File.ReadAllLines(log).Skip(before).ToArray()
                    Assert.Contains("FrmDENP_GET", Assert.Single(added))
                    Assert.Contains("FROM  SITZT A", added(0))
                    Assert.Equal(0, s.Rows)
+                   Assert.Same(caller.Find(Of ComboBox)("cboKUBN_F"), caller.Form.ActiveControl)
                End Sub)
     End Sub
 
