@@ -429,10 +429,11 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Sub subHead_Disp_区分()
 
-        ' Reset first, because types 38 and up hide lbl_1 and cboKUBN_T and the hiding would
-        ' otherwise carry over to a later call.
+        ' Reset first, because types 38 and up hide lbl_1 and cboKUBN_T, and 337 locks cboKUBN_T, and
+        ' this would otherwise carry over to a later call.
         lbl_1.Visible = True
         cboKUBN_T.Visible = True
+        cboKUBN_T.Enabled = True
         lbl_1.Text = ""
 
 

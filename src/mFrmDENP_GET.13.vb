@@ -149,6 +149,7 @@ Partial Public Class mFrmDENP_GET
                         If CInt(Replace(txtDDate_F.Text, "/", "")) <= gintUri_LockDate Then
                             gobjCommDB.FncGET_MSG(0, 51)
                             MsgBox(lblDDate.Text & "は" & gobjCommDB.mstrMsg_2, vbOKOnly, "注意")
+                            mblnFromTo = False
                             txtDDate_F.Focus()
                         End If
                     End If
@@ -158,6 +159,7 @@ Partial Public Class mFrmDENP_GET
                         If CInt(Replace(txtDDate_F.Text, "/", "")) <= gintSiire_LockDate Then
                             gobjCommDB.FncGET_MSG(0, 52)
                             MsgBox(lblDDate.Text & "は" & gobjCommDB.mstrMsg_2, vbOKOnly, "注意")
+                            mblnFromTo = False
                             txtDDate_F.Focus()
                         End If
                     End If

@@ -604,8 +604,9 @@ Partial Public Class mFrmDENP_GET
 
             End Select
         End With
-        ' The same dialog object served every lookup in this call, so the reference is released
-        ' only here, after the With block.
+        ' The same dialog object served every lookup in this call, so it is disposed and the
+        ' reference released only here, after the With block.
+        objFrmMST_GET.Dispose()
         objFrmMST_GET = Nothing
 
     End Sub

@@ -204,6 +204,7 @@ Partial Public Class mFrmDENP_GET
             End With
 
             '解放
+            frmDispDenp.Dispose()
             frmDispDenp = Nothing
         End If
     End Sub
@@ -586,7 +587,7 @@ Partial Public Class mFrmDENP_GET
                         gintIn区分 = 2
                 End Select
             Case 1  ' 棚卸表
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
@@ -594,7 +595,7 @@ Partial Public Class mFrmDENP_GET
                 End Select
             Case 2  ' 商品別　　　　　　( 返品 )
                 '２０１３．１０．０４ 変更 ---->
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
@@ -610,7 +611,7 @@ Partial Public Class mFrmDENP_GET
                 End Select
                 '２０１３．１０．０４ 変更 <----
             Case 8  ' 棚卸表修正
-                Select Case Me.cboKUBN_F.SelectedIndex
+                Select Case Me.cboKUBN_T.SelectedIndex
                     Case 0
                         gintIn区分 = 1
                     Case 1
