@@ -106,7 +106,7 @@ Partial Public Class mFrmDENP_GET
     End Sub
 
     ''' <summary>
-    ''' Maps the combo index to a KUBN code: 0→1, 1→2, 2→C_検索, 3→C_選択. Any other index, such as -1
+    ''' Maps the combo index to a KUBN code: 0→1, 1→2, 2→11, 3→12. Any other index, such as -1
     ''' when nothing is selected, returns 0, so the BETWEEN bound becomes 0.
     ''' </summary>
     Private Function Fnc35IDX_KUBN(ByVal intIndex As Integer) As Integer
@@ -116,15 +116,15 @@ Partial Public Class mFrmDENP_GET
             Case 1
                 Fnc35IDX_KUBN = 2
             Case 2
-                Fnc35IDX_KUBN = C_検索
+                Fnc35IDX_KUBN = 11
             Case 3
-                Fnc35IDX_KUBN = C_選択
+                Fnc35IDX_KUBN = 12
         End Select
 
     End Function
 
     ''' <summary>
-    ''' Only KUBN 1 to 4 have names. Every other code, including C_検索 and C_選択, is shown as a single
+    ''' Only KUBN 1 to 4 have names. Every other code, including 11 and 12, is shown as a single
     ''' space.
     ''' </summary>
     Private Function Fnc35KUBN_To_Name(ByVal intKubn As Integer) As String

@@ -652,17 +652,17 @@ Partial Public Class mFrmDENP_GET
     End Sub
     ''' <summary>
     ''' The lookup key is (kind, code), so gdtbSNAME needs a two-column primary key in that order.
-    ''' Kind is 9 for C_検索 and 10 for C_選択. Any other gintIn区分 leaves it 0.
+    ''' Kind is 9 for 11 and 10 for 12. Any other gintIn区分 leaves it 0.
     ''' </summary>
     Private Function FncSName_Get(ByVal lngSUB As Long) As String
         Dim intSUBKBN As Integer
         Dim strTemp(1) As Object
         Dim drwDate As System.Data.DataRow ''行オブジェクト
         ''科目取得
-        If gintIn区分 = C_検索 Then
+        If gintIn区分 = 11 Then
             intSUBKBN = 9
         End If
-        If gintIn区分 = C_選択 Then
+        If gintIn区分 = 12 Then
             intSUBKBN = 10
 
         End If
@@ -774,9 +774,9 @@ Partial Public Class mFrmDENP_GET
         ''入力＋ファンクションキー制御
         If e.KeyCode = Keys.Enter Or _
                 e.KeyCode = Keys.Tab Then
-            ' The processing-date flag is read at index C_選択, unlike the fixed index 8 used for
+            ' The processing-date flag is read at index 12, unlike the fixed index 8 used for
             ' store and staff.
-            If str処理日付(C_選択) = "1" Then
+            If str処理日付(12) = "1" Then
                 mblnFromTo = True
             End If
         End If

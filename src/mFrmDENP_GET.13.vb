@@ -131,9 +131,9 @@ Partial Public Class mFrmDENP_GET
         '＊＊この処理(起こし後TABで抜けた時でも入力として判断)
         If eventArgs.KeyCode = System.Windows.Forms.Keys.Return Or _
         eventArgs.KeyCode = System.Windows.Forms.Keys.Tab Then
-            ' Index C_選択 (12) of str伝票日付 is "1" when a From value should be copied into To on
+            ' Index 12 of str伝票日付 is "1" when a From value should be copied into To on
             ' Return or Tab.
-            If str伝票日付(C_選択) = "1" Then
+            If str伝票日付(12) = "1" Then
                 mblnFromTo = True
             End If
         End If
@@ -234,7 +234,7 @@ Partial Public Class mFrmDENP_GET
         '＊＊この処理(起こし後TABで抜けた時でも入力として判断)
         If eventArgs.KeyCode = System.Windows.Forms.Keys.Return Or _
           eventArgs.KeyCode = System.Windows.Forms.Keys.Tab Then
-            If str伝票日付(C_選択) = "1" Then
+            If str伝票日付(12) = "1" Then
                 mblnFromTo = True
             End If
         End If

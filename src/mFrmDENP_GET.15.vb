@@ -109,8 +109,8 @@ Partial Public Class mFrmDENP_GET
 
 #Region "     Function Fnc38IDX_KUBN"
     ''' <summary>
-    ''' Maps the combo index to the stored KUBN value; indexes 5 and 6 reuse C_検索 and C_選択 (11 and
-    ''' 12), and any other index gives 0.
+    ''' Maps the combo index to the stored KUBN value; indexes 5 and 6 give 11 and 12, and
+    ''' any other index gives 0.
     ''' </summary>
     Private Function Fnc38IDX_KUBN(ByVal intIndex As Integer) As Integer
         Select Case intIndex
@@ -119,9 +119,9 @@ Partial Public Class mFrmDENP_GET
             Case 4
                 Return 3
             Case 5
-                Return C_検索
+                Return 11
             Case 6
-                Return C_選択
+                Return 12
         End Select
         Return 0
     End Function
@@ -245,11 +245,11 @@ Partial Public Class mFrmDENP_GET
                 Case 5
                     ' gintIn区分 is set only inside the loop, so with no rows it keeps its earlier
                     ' value.
-                    gintIn区分 = C_検索
+                    gintIn区分 = 11
                     mrsDENP(I, "SUB").Value = Format(CInt(drRow("FRKUBN")), "####0")
                     mrsDENP(I, "SUBNM").Value = FncSName_Get(CInt(drRow("FRKUBN")))
                 Case 6
-                    gintIn区分 = C_選択
+                    gintIn区分 = 12
                     mrsDENP(I, "SUB").Value = Format(CInt(drRow("FRKUBN")), "####0")
                     mrsDENP(I, "SUBNM").Value = FncSName_Get(CInt(drRow("FRKUBN")))
             End Select

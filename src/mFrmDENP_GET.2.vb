@@ -185,11 +185,11 @@ Partial Public Class mFrmDENP_GET
             ' from the last such row.
             Select Case CInt(rsRecKeyTree("KUBN"))
                 Case 11
-                    gintIn区分 = C_検索
+                    gintIn区分 = 11
                     mrsDENP(intRow, "SUB").Value = Format(CInt(rsRecKeyTree("FRKUBN")), "####0")
                     mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(rsRecKeyTree("FRKUBN")))
                 Case 12
-                    gintIn区分 = C_選択
+                    gintIn区分 = 12
                     mrsDENP(intRow, "SUB").Value = Format(CInt(rsRecKeyTree("FRKUBN")), "####0")
                     mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(rsRecKeyTree("FRKUBN")))
             End Select

@@ -275,18 +275,17 @@ Partial Public Class mFrmDENP_GET
 
         subLOCAL_XML_Get()
 
-        ' Entries 0 to C_検索 are replaced by index, so cboDENP must already hold at least C_検索 + 1
-        ' items.
-        For intI As Integer = 0 To C_検索
+        ' Entries 0 to 11 are replaced by index, so cboDENP must already hold at least 12 items.
+        For intI As Integer = 0 To 11
             cboDENP.Items(intI) = str種別(intI)
         Next
         If gbln経費伝票 = True Then
             ' The drop-down height grows with each extra kind so the whole list shows without
             ' scrolling.
             cboDENP.MaxDropDownItems = 13         '19990809 add
-            ' The added item lands at index C_選択, and its text is then replaced with str種別(C_選択).
+            ' The added item lands at index 12, and its text is then replaced with str種別(12).
             cboDENP.Items.Add("経費")          '19990809 add
-            cboDENP.Items(C_選択) = str種別(C_選択) '19990809 add
+            cboDENP.Items(12) = str種別(12) '19990809 add
         End If
 
         If gbln商品組替 = True Then
@@ -315,7 +314,7 @@ Partial Public Class mFrmDENP_GET
 
         Else
             ' Among the caller modes, only the search mode loads the index first.
-            If gintInMode = C_検索 Then '検索
+            If gintInMode = 11 Then '検索
                 subMF_Index_Get()               '取込 From Index   '1115 Mod
             End If
 
@@ -372,15 +371,15 @@ Partial Public Class mFrmDENP_GET
                     cboDENP.SelectedIndex = 10
 
                 Case 72
-                    mint伝票No = C_検索
-                    cboDENP.SelectedIndex = C_検索
+                    mint伝票No = 11
+                    cboDENP.SelectedIndex = 11
 
                 Case 151
                     If gbln経費伝票 = False Then
                         blnF12XMode = True  '19990812被り
                     Else
-                        mint伝票No = C_選択                         '19990812被り
-                        cboDENP.SelectedIndex = C_選択  '19990812被り
+                        mint伝票No = 12                         '19990812被り
+                        cboDENP.SelectedIndex = 12  '19990812被り
                     End If
 
                 Case 81

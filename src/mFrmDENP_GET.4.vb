@@ -616,10 +616,10 @@ Partial Public Class mFrmDENP_GET
                 cboKUBN_F.Items.Add(" 1:" & str種別(10))
             Case 72 '取置
                 cboKUBN_F.Enabled = False
-                cboKUBN_F.Items.Add(" 1:" & str種別(C_検索))
+                cboKUBN_F.Items.Add(" 1:" & str種別(11))
             Case 151 '経費伝票
                 cboKUBN_F.Enabled = False
-                cboKUBN_F.Items.Add(" 1:" & str種別(C_選択))
+                cboKUBN_F.Items.Add(" 1:" & str種別(12))
             Case 81 '商品組替伝票
                 cboKUBN_F.Enabled = False
                 cboKUBN_F.Items.Add(" 1:" & str種別(13))

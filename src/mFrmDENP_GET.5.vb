@@ -142,9 +142,9 @@ Partial Public Class mFrmDENP_GET
                         For i = 8 To 13
                             mrsDENP.ColumnHeaders(i - 8, 1).Caption = strET_06(i)
                         Next
-                        ' This branch covers values 11 and 12 only. 11 (C_検索) gets the SName9 set
+                        ' This branch covers values 11 and 12 only. 11 gets the SName9 set
                         ' and 12 gets the SName10 set.
-                        If Me.gintIn区分 = C_検索 Then
+                        If Me.gintIn区分 = 11 Then
                             'フレームセット（取消）
                             Call subCond1_SName9_FT_Set()
                         Else

@@ -105,9 +105,9 @@ Partial Public Class mFrmDENP_GET
         Dim ij As Integer
         Dim strTMP() As String
 
-        ' ij is the last index copied from the header lists. It stays C_選択 unless the 商品組替
+        ' ij is the last index copied from the header lists. It stays 12 unless the 商品組替
         ' settings are present.
-        ij = C_選択
+        ij = 12
 
         strTMP = Split(Me.Xml設定.XmlET_01, ",")
         For ii = 0 To 15
@@ -176,7 +176,7 @@ Partial Public Class mFrmDENP_GET
             gbln経費伝票 = False
         Else
             gbln経費伝票 = True
-            ij = C_選択
+            ij = 12
             strTMP = Split(Me.Xml設定.XmlET_13, ",")
             For ii = 0 To 15
                 strET_13(ii) = strTMP(ii).TrimEnd

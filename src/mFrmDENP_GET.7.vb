@@ -119,16 +119,16 @@ Partial Public Class mFrmDENP_GET
                         ' Type 38 reads no KUBN column. Its category comes from the slip combo
                         ' index instead, so this must stay in step with
                         ' cboDENP_SelectedIndexChanged, where indexes 3 to 6 set gintIn区分 to 1, 3,
-                        ' C_検索 and C_選択.
+                        ' 11 and 12.
                         Select Case Me.cboDENP.SelectedIndex
                             Case 3
                                 .gintInKubn = 1
                             Case 4
                                 .gintInKubn = 3
                             Case 5
-                                .gintInKubn = C_検索
+                                .gintInKubn = 11
                             Case 6
-                                .gintInKubn = C_選択
+                                .gintInKubn = 12
                         End Select
                     Case 39
                         .gintInDenpNo = 39
@@ -400,8 +400,7 @@ Partial Public Class mFrmDENP_GET
         ' returns to the combo.
         If gintInMode = 0 Then
             ' Indexes 3 to 6 all search type 38 and differ only in gintIn区分, which sub表示処理 and
-            ' subHead_Disp_その他 both read. For indexes 11 and 12, mint伝票No gets C_検索 and C_選択,
-            ' whose values are 11 and 12, so mint伝票No still equals the combo index.
+            ' subHead_Disp_その他 both read.
             Select Case Me.cboDENP.SelectedIndex
                 Case 0
                     mint伝票No = 0
@@ -427,11 +426,11 @@ Partial Public Class mFrmDENP_GET
                 Case 5
                     mint伝票No = 5
                     Me.gintInDenpNo = 38
-                    Me.gintIn区分 = C_検索
+                    Me.gintIn区分 = 11
                 Case 6
                     mint伝票No = 6
                     Me.gintInDenpNo = 38
-                    Me.gintIn区分 = C_選択
+                    Me.gintIn区分 = 12
 
                     '２０１３．１０．０４ 変更 <----
                 Case 7
@@ -454,11 +453,11 @@ Partial Public Class mFrmDENP_GET
                     Me.gintIn区分 = 1
                 Case 11
                     '12/06/08 追加
-                    mint伝票No = C_検索
+                    mint伝票No = 11
                     Me.gintInDenpNo = 72
                     Me.gintIn区分 = 1
                 Case 12
-                    mint伝票No = C_選択
+                    mint伝票No = 12
                     Me.gintInDenpNo = 151
                     Me.gintIn区分 = 1
                 Case 13
@@ -519,11 +518,11 @@ Partial Public Class mFrmDENP_GET
                     Case 3
                         gintIn区分 = 4
                     Case 4
-                        ' C_検索 and C_選択 (11 and 12) come after 4 as the fifth and sixth category
+                        ' 11 and 12 come after 4 as the fifth and sixth category
                         ' values.
-                        gintIn区分 = C_検索
+                        gintIn区分 = 11
                     Case 5
-                        gintIn区分 = C_選択
+                        gintIn区分 = 12
                 End Select
                 '２０１３．１０．０４ 変更 <----
             Case 3  ' 振入
@@ -539,12 +538,12 @@ Partial Public Class mFrmDENP_GET
             Case 5  ' 振替
                 Select Case Me.cboKUBN_F.SelectedIndex
                     Case 0
-                        gintIn区分 = C_検索
+                        gintIn区分 = 11
                 End Select
             Case 6  ' 振替
                 Select Case Me.cboKUBN_F.SelectedIndex
                     Case 0
-                        gintIn区分 = C_選択
+                        gintIn区分 = 12
                 End Select
             Case 7  ' 調整在庫
                 Select Case Me.cboKUBN_F.SelectedIndex
@@ -605,9 +604,9 @@ Partial Public Class mFrmDENP_GET
                     Case 3
                         gintIn区分 = 4
                     Case 4
-                        gintIn区分 = C_検索
+                        gintIn区分 = 11
                     Case 5
-                        gintIn区分 = C_選択
+                        gintIn区分 = 12
                 End Select
                 '２０１３．１０．０４ 変更 <----
             Case 8  ' 棚卸表修正
@@ -669,7 +668,7 @@ Partial Public Class mFrmDENP_GET
                         Me.txtCond1_F.MaxLength = 4             '伝票番号
                         Me.txtCond1_T.MaxLength = 4             '伝票
                         Call subBUMON_SYORI()
-                    Case C_検索, C_選択
+                    Case 11, 12
                         Me.txtCond1_F.NnsMaxValue = 9999999999        '伝票番号
                         Me.txtCond1_T.NnsMaxValue = 9999999999        '伝票番号
                         Me.txtCond1_F.MaxLength = 10             '伝票番号

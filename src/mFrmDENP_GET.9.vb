@@ -463,9 +463,8 @@ POINT_05:
     End Sub
 	
 	''' <summary>
-	''' Maps combo indexes 0 to 3 to codes 1 to 4, and indexes 4 and 5 to 11 and 12 through
-	''' constants that hold those values. Any other index, such as -1 when nothing is selected,
-	''' returns 0.
+	''' Maps combo indexes 0 to 3 to codes 1 to 4, and indexes 4 and 5 to 11 and 12. Any other
+	''' index, such as -1 when nothing is selected, returns 0.
 	''' </summary>
 	Private Function Fnc37IDX_KUBN(ByVal intIndex As Integer) As Integer
 		'機能：コンボボックスのインデックスよりＯＲＡ値を取得
@@ -480,9 +479,9 @@ POINT_05:
 			Case 3
 				Fnc37IDX_KUBN = 4
 			Case 4
-				Fnc37IDX_KUBN = C_検索 '現金仕入
+				Fnc37IDX_KUBN = 11 '現金仕入
 			Case 5
-				Fnc37IDX_KUBN = C_選択 '現金返品
+				Fnc37IDX_KUBN = 12 '現金返品
 		End Select
 	End Function
 	

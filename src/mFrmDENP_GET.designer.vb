@@ -355,7 +355,7 @@ Partial Class mFrmDENP_GET
         Me.Label1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Label1.Font = New System.Drawing.Font("ＭＳ ゴシック", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Label1.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.Label1.Location = New System.Drawing.Point(8, C_選択)
+        Me.Label1.Location = New System.Drawing.Point(8, 12)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(108, 23)
         Me.Label1.TabIndex = 70
@@ -369,7 +369,7 @@ Partial Class mFrmDENP_GET
         Me.cboDENP.FormattingEnabled = True
         Me.cboDENP.Items.AddRange(New Object() {"発注", "売上", "仕入", "移動(店間)", "移動(部門)", "移動(振－)", "移動(振＋)", "棚卸", "発注ﾌｧｲﾙ", "売掛入金", "買掛", "取置"})
         Me.cboDENP.Location = New System.Drawing.Point(8, 36)
-        Me.cboDENP.MaxDropDownItems = C_選択
+        Me.cboDENP.MaxDropDownItems = 12
         Me.cboDENP.Name = "cboDENP"
         Me.cboDENP.Size = New System.Drawing.Size(108, 23)
         Me.cboDENP.TabIndex = 1
@@ -455,7 +455,7 @@ Partial Class mFrmDENP_GET
         Me.txtTANTO_F.NnsSelAll = True
         Me.txtTANTO_F.Nnsﾏｲﾅｽ = False
         Me.txtTANTO_F.Size = New System.Drawing.Size(100, 20)
-        Me.txtTANTO_F.TabIndex = C_選択
+        Me.txtTANTO_F.TabIndex = 12
         Me.txtTANTO_F.Tag = "5"
         Me.txtTANTO_F.Text = "0"
         Me.txtTANTO_F.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
@@ -602,7 +602,7 @@ Partial Class mFrmDENP_GET
         Me.txtCond1_T.NnsSelAll = True
         Me.txtCond1_T.Nnsﾏｲﾅｽ = False
         Me.txtCond1_T.Size = New System.Drawing.Size(100, 20)
-        Me.txtCond1_T.TabIndex = C_検索
+        Me.txtCond1_T.TabIndex = 11
         Me.txtCond1_T.Tag = "4"
         Me.txtCond1_T.Text = "99999999"
         Me.txtCond1_T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
@@ -948,7 +948,7 @@ Partial Class mFrmDENP_GET
         '
         'mrsDENP
         '
-        Me.mrsDENP.ActiveBorder = New GrapeCity.Win.ElTabelle.BorderLine(System.Drawing.Color.Black, C_選択)
+        Me.mrsDENP.ActiveBorder = New GrapeCity.Win.ElTabelle.BorderLine(System.Drawing.Color.Black, 12)
         Me.mrsDENP.AlternateMRowColor = True
         Me.mrsDENP.Data = CType(resources.GetObject("mrsDENP.Data"), GrapeCity.Win.ElTabelle.TemplateData)
         Me.mrsDENP.Location = New System.Drawing.Point(4, 196)
@@ -971,7 +971,7 @@ Partial Class mFrmDENP_GET
         Me.lblHINBAN.BackColor = System.Drawing.Color.Silver
         Me.lblHINBAN.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblHINBAN.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.lblHINBAN.Location = New System.Drawing.Point(504, C_選択)
+        Me.lblHINBAN.Location = New System.Drawing.Point(504, 12)
         Me.lblHINBAN.Name = "lblHINBAN"
         Me.lblHINBAN.Size = New System.Drawing.Size(100, 20)
         Me.lblHINBAN.TabIndex = 105
@@ -984,7 +984,7 @@ Partial Class mFrmDENP_GET
         Me.txtHINBAN.AllowDrop = True
         Me.txtHINBAN.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.txtHINBAN.ImeMode = System.Windows.Forms.ImeMode.Off
-        Me.txtHINBAN.Location = New System.Drawing.Point(604, C_選択)
+        Me.txtHINBAN.Location = New System.Drawing.Point(604, 12)
         Me.txtHINBAN.MaxLength = 15
         Me.txtHINBAN.Name = "txtHINBAN"
         Me.txtHINBAN.NnsCharMode = NnsTextBox.NnsTextBox.CHAR_MODE.ALL
