@@ -206,53 +206,53 @@ Partial Public Class mFrmDENP_GET
 
         ' Slot 0 is enabled as well as the visible keys, and the loop below copies only 1 to 24.
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True             '終了/戻る
-        CntFP.mcntFPstrL_NAME(1) = "F1"             '終了/戻る
+        CntFP.mcntFPintF_FUNC(C_終了) = True             '終了/戻る
+        CntFP.mcntFPstrL_NAME(C_終了) = "F1"             '終了/戻る
         ' Mode 0 is the stand-alone start, so F1 ends the program. Any other mode returns to the
         ' calling screen.
         If gintInMode = 0 Then
-            CntFP.mcntFPstrB_NAME(1) = "終了"
+            CntFP.mcntFPstrB_NAME(C_終了) = "終了"
         Else
-            CntFP.mcntFPstrB_NAME(1) = "戻る"
+            CntFP.mcntFPstrB_NAME(C_終了) = "戻る"
         End If
 
-        CntFP.mcntFPcolBColor(1) = System.Drawing.Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = System.Drawing.Color.Black
+        CntFP.mcntFPcolBColor(C_終了) = System.Drawing.Color.LightCoral
+        CntFP.mcntFPcolFColor(C_終了) = System.Drawing.Color.Black
 
-        CntFP.mcntFPintF_FUNC(3) = True             '中断
-        CntFP.mcntFPstrL_NAME(3) = "F3"
-        CntFP.mcntFPstrB_NAME(3) = "中止"
-        CntFP.mcntFPcolBColor(3) = System.Drawing.Color.LightPink
-        CntFP.mcntFPcolFColor(3) = System.Drawing.Color.Red
+        CntFP.mcntFPintF_FUNC(C_中止) = True             '中断
+        CntFP.mcntFPstrL_NAME(C_中止) = "F3"
+        CntFP.mcntFPstrB_NAME(C_中止) = "中止"
+        CntFP.mcntFPcolBColor(C_中止) = System.Drawing.Color.LightPink
+        CntFP.mcntFPcolFColor(C_中止) = System.Drawing.Color.Red
 
-        CntFP.mcntFPintF_FUNC(5) = False            'プレヴュー印字
-        CntFP.mcntFPstrL_NAME(5) = "F5"
-        CntFP.mcntFPstrB_NAME(5) = "表示"
-        CntFP.mcntFPcolBColor(5) = System.Drawing.Color.LightGray
-        CntFP.mcntFPcolFColor(5) = System.Drawing.Color.Black
+        CntFP.mcntFPintF_FUNC(C_印刷) = False            'プレヴュー印字
+        CntFP.mcntFPstrL_NAME(C_印刷) = "F5"
+        CntFP.mcntFPstrB_NAME(C_印刷) = "表示"
+        CntFP.mcntFPcolBColor(C_印刷) = System.Drawing.Color.LightGray
+        CntFP.mcntFPcolFColor(C_印刷) = System.Drawing.Color.Black
 
-        CntFP.mcntFPintF_FUNC(6) = False            '※仮※
-        CntFP.mcntFPstrL_NAME(6) = "F6"
-        CntFP.mcntFPstrB_NAME(6) = "即印字"
-        CntFP.mcntFPcolBColor(6) = System.Drawing.Color.LightGray
-        CntFP.mcntFPcolFColor(6) = System.Drawing.Color.Black
+        CntFP.mcntFPintF_FUNC(C_即印刷) = False            '※仮※
+        CntFP.mcntFPstrL_NAME(C_即印刷) = "F6"
+        CntFP.mcntFPstrB_NAME(C_即印刷) = "即印字"
+        CntFP.mcntFPcolBColor(C_即印刷) = System.Drawing.Color.LightGray
+        CntFP.mcntFPcolFColor(C_即印刷) = System.Drawing.Color.Black
 
         '0709　修正 F7に"ＰＤＦ"メニュー追加
         '**************************************
 
-        CntFP.mcntFPintF_FUNC(7) = False            'ＰＤＦ*******
-        CntFP.mcntFPstrL_NAME(7) = "F7"             'Button7をＰＤＦに
-        CntFP.mcntFPstrB_NAME(7) = "ＰＤＦ"
-        CntFP.mcntFPcolBColor(7) = System.Drawing.Color.LightGray
-        CntFP.mcntFPcolFColor(7) = System.Drawing.Color.Black
+        CntFP.mcntFPintF_FUNC(C_ＰＤＦ) = False            'ＰＤＦ*******
+        CntFP.mcntFPstrL_NAME(C_ＰＤＦ) = "F7"             'Button7をＰＤＦに
+        CntFP.mcntFPstrB_NAME(C_ＰＤＦ) = "ＰＤＦ"
+        CntFP.mcntFPcolBColor(C_ＰＤＦ) = System.Drawing.Color.LightGray
+        CntFP.mcntFPcolFColor(C_ＰＤＦ) = System.Drawing.Color.Black
 
         '**************************************
 
-        CntFP.mcntFPintF_FUNC(8) = False            'ＣＳＶ
-        CntFP.mcntFPstrL_NAME(8) = "F8"             'Button8をＣＳＶに
-        CntFP.mcntFPstrB_NAME(8) = "ＣＳＶ"
-        CntFP.mcntFPcolBColor(8) = System.Drawing.Color.LightGray
-        CntFP.mcntFPcolFColor(8) = System.Drawing.Color.Black
+        CntFP.mcntFPintF_FUNC(C_ＣＳＶ) = False            'ＣＳＶ
+        CntFP.mcntFPstrL_NAME(C_ＣＳＶ) = "F8"             'Button8をＣＳＶに
+        CntFP.mcntFPstrB_NAME(C_ＣＳＶ) = "ＣＳＶ"
+        CntFP.mcntFPcolBColor(C_ＣＳＶ) = System.Drawing.Color.LightGray
+        CntFP.mcntFPcolFColor(C_ＣＳＶ) = System.Drawing.Color.Black
 
 
         CntFP.mcntFPintF_FUNC(C_検索) = False                '検索
@@ -489,10 +489,10 @@ Partial Public Class mFrmDENP_GET
 
         Dim intTAG As Integer
 
-        ' Keys.F1 through Keys.F24 are codes 112 to 135, so subtracting 111 gives the panel key
-        ' number 1 to 24 that Fkey and mcntFPintF_FUNC use. For example, F11 (122) becomes 11.
-        If e.KeyCode >= 112 And e.KeyCode <= 135 Then
-            CntFP.cntFkey_Down_Chk(e.KeyCode - 111)
+        ' Keys.F1 through Keys.F24 are consecutive codes, so the distance from Keys.F1 plus one
+        ' gives the panel key number 1 to 24 that Fkey and mcntFPintF_FUNC use. F11 becomes 11.
+        If e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F24 Then
+            CntFP.cntFkey_Down_Chk(e.KeyCode - Keys.F1 + 1)
         ElseIf e.KeyCode = System.Windows.Forms.Keys.Home Then
             ' Tag is converted to Integer because Option Strict is Off. A control with no Tag
             ' gives 0 and nothing happens. Only a positive tag is passed on.
@@ -522,30 +522,30 @@ Partial Public Class mFrmDENP_GET
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
 
         Select Case e
-            Case 1
+            Case C_終了
                 gblnOutFlag = False
                 ' The grid rows are emptied before the form closes.
                 mrsDENP.MaxMRows = 0       '行ｸﾘｱ　   contorol ver 30  00/07/11
                 Me.Close()
 
-            Case 3  '取消し
+            Case C_中止  '取消し
                 subProc_Cancel()
                 ' After a cancel there is no list to choose from, so F12 is disabled and the panel
                 ' is redrawn from Fkey.
                 Fkey(C_選択) = False
                 subFkey_Function()
 
-            Case 5  'プレビュー印字
+            Case C_印刷  'プレビュー印字
                 MsgBox("プレヴュー印字")
 
-            Case 6  '即印字
+            Case C_即印刷  '即印字
                 MsgBox("即印字")
 
-            Case 7  'PDF
+            Case C_ＰＤＦ  'PDF
                 MsgBox("ＰＤＦ")
-            Case 8  'CSV
+            Case C_ＣＳＶ  'CSV
 
-            Case 11 '抽出実行
+            Case C_検索 '抽出実行
                 gobjCommDB.FncGET_MSG(37, 0)  '抽出中 xxxxxx しばらくお待ち下さい。
                 CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 CntFP.cntsubFP_Disp(5)
@@ -553,7 +553,7 @@ Partial Public Class mFrmDENP_GET
                 FncGet_Exec()
                 e = 0
 
-            Case 12
+            Case C_選択
                 subF12_Key_Syori()
 
         End Select

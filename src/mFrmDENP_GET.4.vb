@@ -435,7 +435,7 @@ Partial Public Class mFrmDENP_GET
         ' Leaving any key restores both.
         If e Then
 
-            If intI = 1 Or intI = 3 Then
+            If intI = C_終了 Or intI = C_中止 Then
                 NnsTextBox.NnsTextBox.NnsExitCheckSh = False
                 mblnChk_Cancel = True
             End If
