@@ -43,54 +43,54 @@ Partial Public Class mFrmDENP_GET
 
         ' Slash-separated text becomes one eight-digit integer, the form the grid reverses with
         ' "0000/00/00"; blank or non-numeric text makes CInt throw.
-        mstrSQL_Where = mstrSQL_Where & "   AND A.S_DATE  BETWEEN " & CInt(Replace(CType(txtSDate_F, TextBox).Text, "/", ""))
-        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(CType(txtSDate_T, TextBox).Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "   AND A.S_DATE  BETWEEN " & CInt(Replace(txtSDate_F.Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(txtSDate_T.Text, "/", ""))
 
-        mstrSQL_Where = mstrSQL_Where & "   AND A.DDATE BETWEEN " & CInt(Replace(CType(txtDDate_F, TextBox).Text, "/", ""))
-        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(CType(txtDDate_T, TextBox).Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "   AND A.DDATE BETWEEN " & CInt(Replace(txtDDate_F.Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(txtDDate_T.Text, "/", ""))
 
         ' A range of 0 up to 99999 or more adds no TENPO condition at all, so rows whose TENPO is
         ' null or above the upper bound are then included, which BETWEEN would drop.
-        If CInt(CType(txtTenpo_F, TextBox).Text) = 0 And CInt(CType(txtTenpo_T, TextBox).Text) >= 99999 Then
+        If CInt(txtTenpo_F.Text) = 0 And CInt(txtTenpo_T.Text) >= 99999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.TENPO BETWEEN " & CInt(CType(txtTenpo_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtTenpo_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.TENPO BETWEEN " & CInt(txtTenpo_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtTenpo_T.Text)
         End If
 
         ' CLng is required because 9999999999999 exceeds the Integer range; a full range of 0 up
         ' to that value skips the TANTO filter.
-        If CLng(CType(txtTANTO_F, TextBox).Text) = 0 And CLng(CType(txtTANTO_T, TextBox).Text) >= 9999999999999 Then
+        If CLng(txtTANTO_F.Text) = 0 And CLng(txtTANTO_T.Text) >= 9999999999999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.TANTO BETWEEN " & CLng(CType(txtTANTO_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(CType(txtTANTO_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.TANTO BETWEEN " & CLng(txtTANTO_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(CType(txtDENP_F, TextBox).Text) = 0 And CInt(CType(txtDENP_T, TextBox).Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(CType(txtDENP_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtDENP_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)
         End If
 
         ' Only combo indexes 3 to 6 add a condition from txtCond1; for 3 it filters ATEN, for 4
         ' BUMON and for 5 and 6 FRKUBN.
         Select Case cboDENP.SelectedIndex
             Case 3
-                If CInt(CType(txtCond1_F, TextBox).Text) = 0 And CInt(CType(txtCond1_T, TextBox).Text) >= 99999 Then
+                If CInt(txtCond1_F.Text) = 0 And CInt(txtCond1_T.Text) >= 99999 Then
                 Else
-                    mstrSQL_Where = mstrSQL_Where & "   AND A.ATEN BETWEEN " & CInt(CType(txtCond1_F, TextBox).Text)
-                    mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtCond1_T, TextBox).Text)
+                    mstrSQL_Where = mstrSQL_Where & "   AND A.ATEN BETWEEN " & CInt(txtCond1_F.Text)
+                    mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtCond1_T.Text)
                 End If
             Case 4
-                If CInt(CType(txtCond1_F, TextBox).Text) = 0 And CInt(CType(txtCond1_T, TextBox).Text) >= 9999 Then
+                If CInt(txtCond1_F.Text) = 0 And CInt(txtCond1_T.Text) >= 9999 Then
                 Else
-                    mstrSQL_Where = mstrSQL_Where & "   AND A.BUMON BETWEEN " & CInt(CType(txtCond1_F, TextBox).Text)
-                    mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtCond1_T, TextBox).Text)
+                    mstrSQL_Where = mstrSQL_Where & "   AND A.BUMON BETWEEN " & CInt(txtCond1_F.Text)
+                    mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtCond1_T.Text)
                 End If
             Case 5, 6
-                If CLng(CType(txtCond1_F, TextBox).Text) = 0 And CLng(CType(txtCond1_T, TextBox).Text) >= 9999999999 Then
+                If CLng(txtCond1_F.Text) = 0 And CLng(txtCond1_T.Text) >= 9999999999 Then
                 Else
-                    mstrSQL_Where = mstrSQL_Where & "   AND A.FRKUBN BETWEEN " & CLng(CType(txtCond1_F, TextBox).Text)
-                    mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(CType(txtCond1_T, TextBox).Text)
+                    mstrSQL_Where = mstrSQL_Where & "   AND A.FRKUBN BETWEEN " & CLng(txtCond1_F.Text)
+                    mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtCond1_T.Text)
                 End If
                 ' For indexes 5 and 6, rows with FRKUBN 88 are left out even when the FRKUBN range
                 ' is full.
@@ -254,7 +254,7 @@ Partial Public Class mFrmDENP_GET
                     mrsDENP(I, "SUBNM").Value = FncSName_Get(CInt(drRow("FRKUBN")))
             End Select
             mrsDENP(I, "KEI").Value = Fnc38SKUBN_To_Name(CInt(drRow("SKUBN")))
-            mrsDENP(I, "BIKO").Value = (CStr((drRow("MEMO"))))
+            mrsDENP(I, "BIKO").Value = CStr(drRow("MEMO"))
 
             '選択ボタンの表示
             mrsDENP(I, "btnMEISAI").Editor = celMEISAI
@@ -304,25 +304,25 @@ Partial Public Class mFrmDENP_GET
         mstrSQL_Where = mstrSQL_Where & " 　AND A.DELDATE IN ( 0, 99999999 ) "
 
         mstrSQL_Where = mstrSQL_Where & " 　AND A.KUBN  IN( 21,23,29,30,31,32,33,34,35,36,37,38,39)"
-        mstrSQL_Where = mstrSQL_Where & "   AND A.S_DATE BETWEEN " & CInt(Replace(CType(txtSDate_F, TextBox).Text, "/", ""))
-        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(CType(txtSDate_T, TextBox).Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "   AND A.S_DATE BETWEEN " & CInt(Replace(txtSDate_F.Text, "/", ""))
+        mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(Replace(txtSDate_T.Text, "/", ""))
 
-        If CInt(CType(txtTenpo_F, TextBox).Text) = 0 And CInt(CType(txtTenpo_T, TextBox).Text) >= 99999 Then
+        If CInt(txtTenpo_F.Text) = 0 And CInt(txtTenpo_T.Text) >= 99999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.TENPO BETWEEN " & CInt(CType(txtTenpo_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtTenpo_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.TENPO BETWEEN " & CInt(txtTenpo_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtTenpo_T.Text)
         End If
 
-        If CLng(CType(txtTANTO_F, TextBox).Text) = 0 And CLng(CType(txtTANTO_T, TextBox).Text) >= 9999999999999 Then
+        If CLng(txtTANTO_F.Text) = 0 And CLng(txtTANTO_T.Text) >= 9999999999999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.TANTO BETWEEN " & CLng(CType(txtTANTO_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(CType(txtTANTO_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.TANTO BETWEEN " & CLng(txtTANTO_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CLng(txtTANTO_T.Text)
         End If
 
-        If CInt(CType(txtDENP_F, TextBox).Text) = 0 And CInt(CType(txtDENP_T, TextBox).Text) >= 99999999 Then
+        If CInt(txtDENP_F.Text) = 0 And CInt(txtDENP_T.Text) >= 99999999 Then
         Else
-            mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(CType(txtDENP_F, TextBox).Text)
-            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(CType(txtDENP_T, TextBox).Text)
+            mstrSQL_Where = mstrSQL_Where & "   AND A.DENP  BETWEEN " & CInt(txtDENP_F.Text)
+            mstrSQL_Where = mstrSQL_Where & "       AND " & CInt(txtDENP_T.Text)
         End If
 
         ' DENP is part of the key here, so lines sharing date, store and SEQ but differing in DENP
@@ -383,7 +383,7 @@ Partial Public Class mFrmDENP_GET
             mrsDENP(I, "SUBNM").Value = ""
             mrsDENP(I, "KEI").Value = Format(CInt(drRow("SKEI")), "###,###,##0")
 
-            mrsDENP(I, "BIKO").Value = (CStr((drRow("MEMO"))))
+            mrsDENP(I, "BIKO").Value = CStr(drRow("MEMO"))
 
             '選択ボタンの表示
             mrsDENP(I, "btnMEISAI").Editor = celMEISAI
@@ -413,14 +413,14 @@ Partial Public Class mFrmDENP_GET
     Private Sub subBUMON_SYORI()
 
         If gintIn部門 = 0 Then
-            CType(txtCond1_F, TextBox).Text = Format(0, "####0")
+            txtCond1_F.Text = Format(0, "####0")
             lblCond1_F_Nm.Text = ""
-            CType(txtCond1_T, TextBox).Text = Format(9999, "####0")
+            txtCond1_T.Text = Format(9999, "####0")
             lblCond1_T_Nm.Text = ""
         Else
-            CType(txtCond1_F, TextBox).Text = Format(gintIn部門, "####0")
+            txtCond1_F.Text = Format(gintIn部門, "####0")
             lblCond1_F_Nm.Text = FncBUMON_Get(gintIn部門)
-            CType(txtCond1_T, TextBox).Text = Format(gintIn部門, "####0")
+            txtCond1_T.Text = Format(gintIn部門, "####0")
             lblCond1_T_Nm.Text = FncBUMON_Get(gintIn部門)
         End If
 
@@ -458,14 +458,14 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Sub subKMF_Syori()
         If glngIn顧客 = 0 Then
-            CType(txtCond1_F, TextBox).Text = Format(0, "#############0")
+            txtCond1_F.Text = Format(0, "#############0")
             lblCond1_F_Nm.Text = ""
-            CType(txtCond1_T, TextBox).Text = Format(9999999999999, "############0")
+            txtCond1_T.Text = Format(9999999999999, "############0")
             lblCond1_T_Nm.Text = ""
         Else
-            CType(txtCond1_F, TextBox).Text = Format(glngIn顧客, "############0")
+            txtCond1_F.Text = Format(glngIn顧客, "############0")
             lblCond1_F_Nm.Text = FncKMF_Get(glngIn顧客)
-            CType(txtCond1_T, TextBox).Text = Format(glngIn顧客, "############0")
+            txtCond1_T.Text = Format(glngIn顧客, "############0")
             lblCond1_T_Nm.Text = FncKMF_Get(glngIn顧客)
         End If
     End Sub

@@ -556,7 +556,7 @@ Partial Public Class mFrmDENP_GET
                     ' "yyyy/MM/dd" text come out as "yyyy/MM/dd" before the date check. For
                     ' example, eight digits abcdefgh become "abcd/ef/gh".
                     If IsDate(Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")) Then
-                        txtSDate_F.Text = Format(Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00"), "")
+                        txtSDate_F.Text = Format(Val(Replace(txtSDate_F.Text, "/", "")), "0000/00/00")
                     Else
                         ' If the typed text is not a date, the field falls back to gintSTART_Date
                         ' in the same layout. gintSTART_Date must therefore hold yyyyMMdd digits
@@ -572,7 +572,7 @@ Partial Public Class mFrmDENP_GET
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 440
                     If IsDate(Format(Val(Replace(txtSDate_T.Text, "/", "")), "0000/00/00")) Then
-                        txtSDate_T.Text = Format(Format(Val(Replace(txtSDate_T.Text, "/", "")), "0000/00/00"), "")
+                        txtSDate_T.Text = Format(Val(Replace(txtSDate_T.Text, "/", "")), "0000/00/00")
                     Else
                         txtSDate_T.Text = Format(gintSTART_Date, "0000/00/00")
                     End If
@@ -583,7 +583,7 @@ Partial Public Class mFrmDENP_GET
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 305 + 147
                     If IsDate(Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")) Then
-                        txtDDate_F.Text = Format(Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00"), "")
+                        txtDDate_F.Text = Format(Val(Replace(txtDDate_F.Text, "/", "")), "0000/00/00")
                     Else
                         txtDDate_F.Text = Format(gintSTART_Date, "0000/00/00")
                     End If
@@ -594,7 +594,7 @@ Partial Public Class mFrmDENP_GET
                     Me.mclDate.Top = 4
                     Me.mclDate.Left = 305 + 259
                     If IsDate(Format(Val(Replace(txtDDate_T.Text, "/", "")), "0000/00/00")) Then
-                        txtDDate_T.Text = Format(Format(Val(Replace(txtDDate_T.Text, "/", "")), "0000/00/00"), "")
+                        txtDDate_T.Text = Format(Val(Replace(txtDDate_T.Text, "/", "")), "0000/00/00")
                     Else
                         txtDDate_T.Text = Format(gintSTART_Date, "0000/00/00")
                     End If

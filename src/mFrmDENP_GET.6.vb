@@ -408,8 +408,7 @@ Partial Public Class mFrmDENP_GET
 
         Dim intROW As Integer
 
-        ' Under Option Strict Off, the row text converts back to Integer.
-        intROW = e.Position.MRow.ToString
+        intROW = e.Position.MRow
         ' Column 7 is made active so that a following Enter acts on the select button.
         mrsDENP.ActivePosition = New MPosition(intROW, 7, 0)
     End Sub
@@ -420,7 +419,7 @@ Partial Public Class mFrmDENP_GET
 
         Dim intROW As Integer
 
-        intROW = e.Position.MRow.ToString
+        intROW = e.Position.MRow
         Call sub選択処理(intROW)
 
     End Sub
@@ -432,8 +431,8 @@ Partial Public Class mFrmDENP_GET
         Dim intCOL As Integer
         Dim intROW As Integer
 
-        intCOL = e.Position.Column.ToString
-        intROW = e.Position.MRow.ToString
+        intCOL = e.Position.Column
+        intROW = e.Position.MRow
         Select Case intCOL
             Case 6
                 Call sub表示処理(intROW)
