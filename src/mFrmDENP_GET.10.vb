@@ -305,8 +305,7 @@ Partial Public Class mFrmDENP_GET
         '-----------------
         '仕入先名取得
         '-----------------
-        Dim BUMON As Object() = {intSIIRE}
-        DR = gdtbSIIRE.Rows.Find(BUMON(0))
+        DR = gdtbSIIRE.Rows.Find(intSIIRE)
         If DR Is Nothing Then
             Return ""
         Else

@@ -328,12 +328,9 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Function fncTENPO_Get(ByVal intTENPO As Integer) As String
 
-        Dim strTemp(0) As Object
         Dim drwDate As System.Data.DataRow ''行オブジェクト
 
-        strTemp(0) = intTENPO
-
-        drwDate = gdtbTENPO.Rows.Find(strTemp(0))
+        drwDate = gdtbTENPO.Rows.Find(intTENPO)
         If drwDate Is Nothing Then
             fncTENPO_Get = ""
         Else
@@ -544,12 +541,9 @@ Partial Public Class mFrmDENP_GET
 
     Private Function FncTANTO_Get(ByVal lngTANTO As Long) As String
 
-        Dim strTemp(0) As Object
         Dim drwDate As System.Data.DataRow ''行オブジェクト
 
-        strTemp(0) = lngTANTO
-
-        drwDate = gdtbTANTO.Rows.Find(strTemp(0))
+        drwDate = gdtbTANTO.Rows.Find(lngTANTO)
         If drwDate Is Nothing Then
             FncTANTO_Get = ""
         Else

@@ -130,7 +130,6 @@ Partial Public Class mFrmDENP_GET
         Dim drDATA As DataRow
 
         Dim IntRet As Integer
-        Dim intLoop As Integer
 
         ' An empty table gives -1, so the loop below runs zero times and the grid stays empty.
         IntRet = mdtbData.Rows.Count - 1
@@ -155,7 +154,7 @@ Partial Public Class mFrmDENP_GET
         mrsDENP.AllowUserToAddMRows = True      'スプレットシート　行追加許可
 
         CntFP.mcntFPintPbar(0) = IntRet
-        CntFP.mcntFPintPbar(1) = intLoop
+        CntFP.mcntFPintPbar(1) = 0
 
         '初期処理
         For i = 0 To IntRet
@@ -303,7 +302,6 @@ Partial Public Class mFrmDENP_GET
         Dim drDATA As DataRow
 
         Dim IntRet As Integer
-        Dim intLoop As Integer
 
         IntRet = mdtbData.Rows.Count - 1
 
@@ -325,7 +323,7 @@ Partial Public Class mFrmDENP_GET
         mrsDENP.AllowUserToAddMRows = True      'スプレットシート　行追加許可
 
         CntFP.mcntFPintPbar(0) = IntRet
-        CntFP.mcntFPintPbar(1) = intLoop
+        CntFP.mcntFPintPbar(1) = 0
 
         '初期処理
         For i = 0 To IntRet

@@ -434,10 +434,7 @@ Partial Public Class mFrmDENP_GET
 
         Dim drBUMON As DataRow
 
-        Dim objBUMON As Object() = New Object(0) {}
-
-        objBUMON(0) = intBUMON
-        drBUMON = gdtbBUMON.Rows.Find(objBUMON(0))
+        drBUMON = gdtbBUMON.Rows.Find(intBUMON)
 
         If drBUMON Is Nothing Then
             Return ""

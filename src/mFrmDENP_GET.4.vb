@@ -73,8 +73,6 @@ Partial Public Class mFrmDENP_GET
         '----------------------------------------
         FncGet_Exec = False
 
-        Dim lngL As Decimal = 0
-
         ' The query runs on the UI thread, so the form is repainted first and not left half-drawn
         ' while the database is busy.
         Me.Refresh()
@@ -94,8 +92,6 @@ Partial Public Class mFrmDENP_GET
         cboDENP.Enabled = False
 
         'データグリッド設定
-
-        lngL = mdtbData.Rows.Count
 
         'データが無い場合は
         If mdtbData.Rows.Count = 0 Then

@@ -260,7 +260,6 @@ Partial Public Class mFrmDENP_GET
     Private Sub subMF_Index_Get_Tenpo()
 
         Dim aryKEY(0) As Data.DataColumn
-        Dim objTENPO As clsTENPO.mclsTENPO
 
         ' データテーブル作成
         aryKEY(0) = gdtbTENPO.Columns.Add("CD", GetType(Integer))
@@ -271,18 +270,14 @@ Partial Public Class mFrmDENP_GET
         gdtbTENPO.Columns.Add("NM", GetType(String))
 
         ' マスタデータ取得
-        objTENPO = gobjTenpo
         ' The company code is set on the shared object before the fetch.
-        objTENPO.mintKAISYA = gintIni会社
-        Call objTENPO.fncSQL_DataTable_Index_Get(gdtbTENPO)
-        ' This clears only the local reference. gobjTenpo and its company setting remain.
-        objTENPO = Nothing
+        gobjTenpo.mintKAISYA = gintIni会社
+        Call gobjTenpo.fncSQL_DataTable_Index_Get(gdtbTENPO)
     End Sub
 
     Private Sub subMF_Index_Get_Siire()
 
         Dim aryKEY(0) As Data.DataColumn
-        Dim objSIIRE As clsSIIRE.mclsSIIRE
 
         ' データテーブル作成
         aryKEY(0) = gdtbSIIRE.Columns.Add("CD", GetType(Integer))
@@ -291,16 +286,13 @@ Partial Public Class mFrmDENP_GET
         gdtbSIIRE.Columns.Add("NM", GetType(String))
 
         ' マスタデータ取得
-        objSIIRE = gobjSiire
-        objSIIRE.mintKAISYA = gintIni会社
-        Call objSIIRE.fncSQL_DataTable_Index_Get(gdtbSIIRE)
-        objSIIRE = Nothing
+        gobjSiire.mintKAISYA = gintIni会社
+        Call gobjSiire.fncSQL_DataTable_Index_Get(gdtbSIIRE)
     End Sub
 
     Private Sub subMF_Index_Get_Tanto()
 
         Dim aryKEY(0) As Data.DataColumn
-        Dim objTANTO As clsTANTO.mclsTANTO
 
         ' データテーブル作成
         aryKEY(0) = gdtbTANTO.Columns.Add("CD", GetType(Long))
@@ -309,16 +301,13 @@ Partial Public Class mFrmDENP_GET
         gdtbTANTO.Columns.Add("NM", GetType(String))
 
         ' マスタデータ取得
-        objTANTO = gobjTanto
-        objTANTO.mintKAISYA = gintIni会社
-        Call objTANTO.fncSQL_DataTable_Index_Get(gdtbTANTO)
-        objTANTO = Nothing
+        gobjTanto.mintKAISYA = gintIni会社
+        Call gobjTanto.fncSQL_DataTable_Index_Get(gdtbTANTO)
     End Sub
 
     Private Sub subMF_Index_Get_Bumon()
 
         Dim aryKEY(0) As Data.DataColumn
-        Dim objBumon As clsBUMON.mclsBUMON
 
         ' データテーブル作成
         aryKEY(0) = gdtbBUMON.Columns.Add("CD", GetType(Integer))
@@ -327,16 +316,13 @@ Partial Public Class mFrmDENP_GET
         gdtbBUMON.Columns.Add("NM", GetType(String))
 
         ' マスタデータ取得
-        objBumon = gobjBumon
-        objBumon.mintKaisya = gintIni会社
-        Call objBumon.fncSQL_DataTable_Index_Get(gdtbBUMON)
-        objBumon = Nothing
+        gobjBumon.mintKaisya = gintIni会社
+        Call gobjBumon.fncSQL_DataTable_Index_Get(gdtbBUMON)
     End Sub
 
     Private Sub subMF_Index_Get_SName()
 
         Dim aryKEY(1) As Data.DataColumn
-        Dim objName As clsSNAME.mclsSNAME
 
         ' データテーブル作成
         aryKEY(0) = gdtbSNAME.Columns.Add("MAIN", GetType(Integer))
@@ -346,10 +332,8 @@ Partial Public Class mFrmDENP_GET
         gdtbSNAME.Columns.Add("NM", GetType(String))
 
         ' マスタデータ取得
-        objName = gobjSName
-        objName.mintKaisya = gintIni会社
-        Call objName.fncSQL_DataTable_Index_Get(gdtbSNAME)
-        objName = Nothing
+        gobjSName.mintKaisya = gintIni会社
+        Call gobjSName.fncSQL_DataTable_Index_Get(gdtbSNAME)
 
     End Sub
 

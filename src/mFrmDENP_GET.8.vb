@@ -28,15 +28,12 @@ Partial Public Class mFrmDENP_GET
         ' handling below still runs.
         If mblnChk_Cancel = True Or txtTenpo_T.NnsErrValue = True Then
         Else
-            Dim llngCode As Long
-
             'LostFocusの場合
             Select Case mint伝票No
                 Case 0, 2, 8, 10            '発注伝票No(0) 2:ChkDen  入庫伝票No(2),8:伝票統計_仕入(10),
                     ' An empty From becomes the lowest code, 0. Writing "0" back keeps the CLng
                     ' calls in the To checks from receiving an empty string.
                     If txtCond1_F.Text = vbNullString Then
-                        llngCode = 0
                         lblCond1_F_Nm.Text = ""
                         txtCond1_F.Text = Format(0, "0")
                     Else
@@ -45,7 +42,6 @@ Partial Public Class mFrmDENP_GET
                 Case 1, 9  '売上伝票No(1) 、伝票統計_販売(9)
                     If txtCond1_F.Text = vbNullString Then
 
-                        llngCode = 0
                         lblCond1_F_Nm.Text = ""
                         txtCond1_F.Text = Format(0, "0")
                     Else
@@ -53,7 +49,6 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 3              '（日次MENについて：日次(3)）
                     If txtCond1_F.Text = vbNullString Then
-                        llngCode = 0
                         lblCond1_F_Nm.Text = ""
                         txtCond1_F.Text = Format(0, "0")
                     Else
@@ -61,7 +56,6 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 4              '部門日計表(4)
                     If txtCond1_F.Text = vbNullString Then
-                        llngCode = 0
                         lblCond1_F_Nm.Text = ""
                         txtCond1_F.Text = Format(0, "0")
                     Else
@@ -69,7 +63,6 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 5, 6   '担当者MEN（組織マスター(5),決算チェックリスト仕入(6)
                     If txtCond1_F.Text = vbNullString Then
-                        llngCode = 0
                         lblCond1_F_Nm.Text = ""
                         txtCond1_F.Text = Format(0, "0")
                     Else
@@ -78,7 +71,6 @@ Partial Public Class mFrmDENP_GET
                 ' Card codes have no name lookup, so the label is always left blank.
                 Case 7   '入力カード
                     If txtCond1_F.Text = vbNullString Then
-                        llngCode = 0
                         txtCond1_F.Text = Format(0, "0")
                     End If
                     lblCond1_F_Nm.Text = ""
@@ -86,7 +78,6 @@ Partial Public Class mFrmDENP_GET
                     If txtCond1_F.Text = vbNullString Then
                         ' For this kind the range runs from 1 to 2. An empty From becomes 1 and an
                         ' empty To becomes 2.
-                        llngCode = 1
                         txtCond1_F.Text = "1"
                     End If
                     lblCond1_F_Nm.Text = Fnc商品組替_NM_Get(CInt(txtCond1_F.Text)) '商品組替NM取得
@@ -121,13 +112,11 @@ Partial Public Class mFrmDENP_GET
             ' check goes away once the range is corrected.
             CntFP.cntsubFP_Disp(5)
 
-            Dim llngCode As Long
             Select Case mint伝票No
                 Case 0, 2, 8, 10            '発注伝票No(0) 2:ChkDen  入庫伝票No(2),8:伝票統計_仕入(10),
                     ' An empty To becomes the highest code for its kind. For example, 999999 is
                     ' formatted with "#####0" and shows as "999999".
                     If txtCond1_T.Text = vbNullString Then
-                        llngCode = 999999
                         lblCond1_T_Nm.Text = ""
                         txtCond1_T.Text = Format(999999, "#####0")
                     Else
@@ -137,7 +126,6 @@ Partial Public Class mFrmDENP_GET
                     If txtCond1_T.Text = vbNullString Then
                         ' 13 nines (9,999,999,999,999) exceeds the Integer range, so these codes
                         ' go through CLng. The From side uses CLng for the same reason.
-                        llngCode = 9999999999999
                         lblCond1_T_Nm.Text = ""
                         txtCond1_T.Text = Format(9999999999999, "############0")
                     Else
@@ -145,7 +133,6 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 3              '（日次MENについて：日次(3)）
                     If txtCond1_T.Text = vbNullString Then
-                        llngCode = 99999
                         lblCond1_T_Nm.Text = ""
                         txtCond1_T.Text = Format(99999, "####0")
                     Else
@@ -153,7 +140,6 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 4              '部門日計表(4)
                     If txtCond1_T.Text = vbNullString Then
-                        llngCode = 9999
                         lblCond1_T_Nm.Text = ""
                         txtCond1_T.Text = Format(9999, "###0")
                     Else
@@ -163,7 +149,6 @@ Partial Public Class mFrmDENP_GET
                     If txtCond1_T.Text = vbNullString Then
                         ' 9,999,999,999 is above Integer.MaxValue (2,147,483,647), so this range
                         ' is looked up with CLng rather than CInt.
-                        llngCode = 9999999999
                         lblCond1_T_Nm.Text = ""
                         txtCond1_T.Text = Format(9999999999, "#########0")
                     Else
@@ -171,13 +156,11 @@ Partial Public Class mFrmDENP_GET
                     End If
                 Case 7   '入力カード
                     If txtCond1_T.Text = vbNullString Then
-                        llngCode = 99999999
                         txtCond1_T.Text = Format(99999999, "#######0")
                     End If
                     lblCond1_T_Nm.Text = ""
                 Case 13
                     If txtCond1_T.Text = vbNullString Then
-                        llngCode = 2
                         txtCond1_T.Text = "2"
                     End If
                     lblCond1_T_Nm.Text = Fnc商品組替_NM_Get(CInt(txtCond1_T.Text)) '商品組替NM取得
