@@ -348,7 +348,7 @@ Partial Public Class mFrmDENP_GET
     ''' Skips reformatting while a cancel is pending or the box holds an error; an empty box becomes
     ''' 0.
     ''' </summary>
-    Private Sub txtDENP_F1_LostFocus(sender As Object, e As System.EventArgs) Handles txtDENP_F.LostFocus
+    Private Sub txtDENP_F_LostFocus(sender As Object, e As System.EventArgs) Handles txtDENP_F.LostFocus
 
         Dim lngDENP As Integer
 

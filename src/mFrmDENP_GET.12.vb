@@ -328,13 +328,13 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Function fncTENPO_Get(ByVal intTENPO As Integer) As String
 
-        Dim drwDate As System.Data.DataRow ''行オブジェクト
+        Dim drwData As System.Data.DataRow ''行オブジェクト
 
-        drwDate = gdtbTENPO.Rows.Find(intTENPO)
-        If drwDate Is Nothing Then
+        drwData = gdtbTENPO.Rows.Find(intTENPO)
+        If drwData Is Nothing Then
             fncTENPO_Get = ""
         Else
-            fncTENPO_Get = Mid(drwDate("NM"), 1, 20)
+            fncTENPO_Get = Mid(drwData("NM"), 1, 20)
         End If
 
     End Function
@@ -541,13 +541,13 @@ Partial Public Class mFrmDENP_GET
 
     Private Function FncTANTO_Get(ByVal lngTANTO As Long) As String
 
-        Dim drwDate As System.Data.DataRow ''行オブジェクト
+        Dim drwData As System.Data.DataRow ''行オブジェクト
 
-        drwDate = gdtbTANTO.Rows.Find(lngTANTO)
-        If drwDate Is Nothing Then
+        drwData = gdtbTANTO.Rows.Find(lngTANTO)
+        If drwData Is Nothing Then
             FncTANTO_Get = ""
         Else
-            FncTANTO_Get = Mid(drwDate("NM"), 1, 20)
+            FncTANTO_Get = Mid(drwData("NM"), 1, 20)
         End If
 
     End Function
@@ -651,7 +651,7 @@ Partial Public Class mFrmDENP_GET
     Private Function FncSName_Get(ByVal lngSUB As Long) As String
         Dim intSUBKBN As Integer
         Dim strTemp(1) As Object
-        Dim drwDate As System.Data.DataRow ''行オブジェクト
+        Dim drwData As System.Data.DataRow ''行オブジェクト
         ''科目取得
         If gintIn区分 = 11 Then
             intSUBKBN = 9
@@ -662,11 +662,11 @@ Partial Public Class mFrmDENP_GET
         End If
         strTemp(0) = intSUBKBN
         strTemp(1) = lngSUB
-        drwDate = gdtbSNAME.Rows.Find(strTemp)
-        If drwDate Is Nothing Then
+        drwData = gdtbSNAME.Rows.Find(strTemp)
+        If drwData Is Nothing Then
             FncSName_Get = ""
         Else
-            FncSName_Get = Mid(drwDate("NM"), 1, 20)
+            FncSName_Get = Mid(drwData("NM"), 1, 20)
         End If
 
     End Function

@@ -127,7 +127,7 @@ Partial Public Class mFrmDENP_GET
         If mclDate.Visible = True Then mclDate.Visible = False
     End Sub
 
-    Private Sub txtdDate_F_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtDDate_F.KeyDown
+    Private Sub txtDDate_F_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtDDate_F.KeyDown
         '＊＊この処理(起こし後TABで抜けた時でも入力として判断)
         If eventArgs.KeyCode = System.Windows.Forms.Keys.Return Or _
         eventArgs.KeyCode = System.Windows.Forms.Keys.Tab Then
@@ -186,7 +186,7 @@ Partial Public Class mFrmDENP_GET
         If mclDate.Visible = True Then mclDate.Visible = False
     End Sub
 
-    Private Sub txtdDate_T_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDDate_T.LostFocus
+    Private Sub txtDDate_T_LostFocus(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDDate_T.LostFocus
         '有効日付チェック
         If Not (mblnChk_Cancel Or txtDDate_T.NnsErrValue) Then
             'Ｌｏｃｋ月チェック '2004.02.09

@@ -136,8 +136,8 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Sub sub商品組替伝票_Data_81()
 
-        Dim obutn_SELECT As ButtonEditor = New ButtonEditor '選択
-        obutn_SELECT.Text = "選択"
+        Dim obtn_SELECT As ButtonEditor = New ButtonEditor '選択
+        obtn_SELECT.Text = "選択"
         Dim obtn_MEISAI As ButtonEditor = New ButtonEditor '表示
         obtn_MEISAI.Text = "表示"
 
@@ -145,7 +145,7 @@ Partial Public Class mFrmDENP_GET
 
 
         Dim intLoopMax As Integer
-        Dim rsRecKeyTree As DataRow
+        Dim drRow As DataRow
         ' With no rows this is -1, so the loop never runs and an empty grid is shown.
         intLoopMax = mdtbData.Rows.Count - 1
 
@@ -163,44 +163,44 @@ Partial Public Class mFrmDENP_GET
             CntFP.mcntFPintPbar(1) = intRow
             CntFP.cntsubFP_Disp(6)
 
-            rsRecKeyTree = mdtbData.Rows(intRow)
+            drRow = mdtbData.Rows(intRow)
             '----------------- 一覧にデータセット -----------------
             mrsDENP(intRow, "KUBNNM").Value = Fnc81KUBN_To_Name(cboDENP.SelectedIndex)
             ' An 8-digit value is split 4/2/2 with slashes for display.
-            mrsDENP(intRow, "SDATE").Value = Format(CInt(rsRecKeyTree("SDATE")), "0000/00/00")
-            mrsDENP(intRow, "TENPO").Value = Format(CInt(rsRecKeyTree("TENPO")), "####0")
-            mrsDENP(intRow, "TENPONM").Value = fncTENPO_Get(CInt(rsRecKeyTree("TENPO")))
+            mrsDENP(intRow, "SDATE").Value = Format(CInt(drRow("SDATE")), "0000/00/00")
+            mrsDENP(intRow, "TENPO").Value = Format(CInt(drRow("TENPO")), "####0")
+            mrsDENP(intRow, "TENPONM").Value = fncTENPO_Get(CInt(drRow("TENPO")))
             ' For this voucher type the KOSU column shows NDATE. A 0 is left blank instead of
             ' being shown as zeros.
-            If CInt(rsRecKeyTree("NDATE")) <> 0 Then
-                mrsDENP(intRow, "KOSU").Value = Format(CInt(rsRecKeyTree("NDATE")), "0000/00/00")
+            If CInt(drRow("NDATE")) <> 0 Then
+                mrsDENP(intRow, "KOSU").Value = Format(CInt(drRow("NDATE")), "0000/00/00")
             End If
 
-            mrsDENP(intRow, "TANTONM").Value = FncTANTO_Get(CLng(rsRecKeyTree("TANTO")))
-            mrsDENP(intRow, "DENP").Value = Format(CInt(rsRecKeyTree("DENP")), "#######0")
+            mrsDENP(intRow, "TANTONM").Value = FncTANTO_Get(CLng(drRow("TANTO")))
+            mrsDENP(intRow, "DENP").Value = Format(CInt(drRow("DENP")), "#######0")
 
-            mrsDENP(intRow, "DDATE").Value = Format(CInt(rsRecKeyTree("DDATE")), "0000/00/00")
+            mrsDENP(intRow, "DDATE").Value = Format(CInt(drRow("DDATE")), "0000/00/00")
 
             ' Only KUBN 11 and 12 fill SUB and SUBNM. After the loop, gintIn区分 holds the value
             ' from the last such row.
-            Select Case CInt(rsRecKeyTree("KUBN"))
+            Select Case CInt(drRow("KUBN"))
                 Case 11
                     gintIn区分 = 11
-                    mrsDENP(intRow, "SUB").Value = Format(CInt(rsRecKeyTree("FRKUBN")), "####0")
-                    mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(rsRecKeyTree("FRKUBN")))
+                    mrsDENP(intRow, "SUB").Value = Format(CInt(drRow("FRKUBN")), "####0")
+                    mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(drRow("FRKUBN")))
                 Case 12
                     gintIn区分 = 12
-                    mrsDENP(intRow, "SUB").Value = Format(CInt(rsRecKeyTree("FRKUBN")), "####0")
-                    mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(rsRecKeyTree("FRKUBN")))
+                    mrsDENP(intRow, "SUB").Value = Format(CInt(drRow("FRKUBN")), "####0")
+                    mrsDENP(intRow, "SUBNM").Value = FncSName_Get(CInt(drRow("FRKUBN")))
             End Select
-            mrsDENP(intRow, "KEI").Value = Fnc81SKUBN_To_Name(CInt(rsRecKeyTree("SKUBN")))
-            mrsDENP(intRow, "BIKO").Value = CStr(rsRecKeyTree("MEMO"))
+            mrsDENP(intRow, "KEI").Value = Fnc81SKUBN_To_Name(CInt(drRow("SKUBN")))
+            mrsDENP(intRow, "BIKO").Value = CStr(drRow("MEMO"))
 
             ' One editor instance is shared by every row. The select button is added only when
             ' gintInMode is 1.
             mrsDENP(intRow, "btnMEISAI").Editor = obtn_MEISAI
             If gintInMode = 1 Then
-                mrsDENP(intRow, "btnSELECT").Editor = obutn_SELECT
+                mrsDENP(intRow, "btnSELECT").Editor = obtn_SELECT
             End If
         Next intRow
         ' Turned off again so the user can't add blank rows to the result list.
@@ -283,8 +283,8 @@ Partial Public Class mFrmDENP_GET
     ''' </summary>
     Private Sub sub経費伝票_Data_151()
 
-        Dim obutn_SELECT As ButtonEditor = New ButtonEditor '選択
-        obutn_SELECT.Text = "選択"
+        Dim obtn_SELECT As ButtonEditor = New ButtonEditor '選択
+        obtn_SELECT.Text = "選択"
         Dim obtn_MEISAI As ButtonEditor = New ButtonEditor '表示
         obtn_MEISAI.Text = "表示"
 
@@ -292,7 +292,7 @@ Partial Public Class mFrmDENP_GET
 
 
         Dim intLoopMax As Integer
-        Dim rsRecKeyTree As DataRow
+        Dim drRow As DataRow
 
         intLoopMax = mdtbData.Rows.Count - 1
 
@@ -308,29 +308,29 @@ Partial Public Class mFrmDENP_GET
             CntFP.mcntFPintPbar(1) = intRow
             CntFP.cntsubFP_Disp(6)
 
-            rsRecKeyTree = mdtbData.Rows(intRow)
+            drRow = mdtbData.Rows(intRow)
             '----------------- 一覧にデータセット -----------------
 
             mrsDENP(intRow, "KUBNNM").Value = "経費伝票"
-            mrsDENP(intRow, "SDATE").Value = Format(CInt(rsRecKeyTree("SDATE")), "0000/00/00")
-            mrsDENP(intRow, "TENPO").Value = Format(CInt(rsRecKeyTree("TENPO")), "####0")
-            mrsDENP(intRow, "TENPONM").Value = fncTENPO_Get(CInt(rsRecKeyTree("TENPO")))
+            mrsDENP(intRow, "SDATE").Value = Format(CInt(drRow("SDATE")), "0000/00/00")
+            mrsDENP(intRow, "TENPO").Value = Format(CInt(drRow("TENPO")), "####0")
+            mrsDENP(intRow, "TENPONM").Value = fncTENPO_Get(CInt(drRow("TENPO")))
             ' Thousands separators are added, so 12345 shows as 12,345.
-            mrsDENP(intRow, "KOSU").Value = Format(CInt(rsRecKeyTree("KOSU")), "####,##0")
-            mrsDENP(intRow, "TANTONM").Value = FncTANTO_Get(CLng(rsRecKeyTree("TANTO")))
-            mrsDENP(intRow, "DENP").Value = Format(CInt(rsRecKeyTree("DENP")), "#######0")
+            mrsDENP(intRow, "KOSU").Value = Format(CInt(drRow("KOSU")), "####,##0")
+            mrsDENP(intRow, "TANTONM").Value = FncTANTO_Get(CLng(drRow("TANTO")))
+            mrsDENP(intRow, "DENP").Value = Format(CInt(drRow("DENP")), "#######0")
 
             ' These columns belong to product-regrouping vouchers and are blanked here. KEI holds
             ' the summed UKEI instead of the entry-method name.
             mrsDENP(intRow, "DDATE").Value = ""
             mrsDENP(intRow, "SUB").Value = Nothing
             mrsDENP(intRow, "SUBNM").Value = " "
-            mrsDENP(intRow, "KEI").Value = Format(CInt(rsRecKeyTree("UKEI")), "###,###,##0")
-            mrsDENP(intRow, "BIKO").Value = CStr(rsRecKeyTree("MEMO"))
+            mrsDENP(intRow, "KEI").Value = Format(CInt(drRow("UKEI")), "###,###,##0")
+            mrsDENP(intRow, "BIKO").Value = CStr(drRow("MEMO"))
 
             mrsDENP(intRow, "btnMEISAI").Editor = obtn_MEISAI
             If gintInMode = 1 Then
-                mrsDENP(intRow, "btnSELECT").Editor = obutn_SELECT
+                mrsDENP(intRow, "btnSELECT").Editor = obtn_SELECT
             End If
         Next intRow
 

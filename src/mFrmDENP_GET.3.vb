@@ -25,7 +25,7 @@ Partial Public Class mFrmDENP_GET
     '　　　　　　コントロール常駐処理
     '　　　　　　フォーム全体でのキー操作
     '----------------------------------------------------------------------
-    Private Sub mFrmDEBP_GET_FormClosed(
+    Private Sub mFrmDENP_GET_FormClosed(
     sender As Object,
     e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
