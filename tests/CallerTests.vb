@@ -1,5 +1,5 @@
-' The screen as another program's dialog (J13): preset keys, the search at once, the kinds that
-' only a caller asks for (235, 237, 337), and the kinds it refuses without their settings.
+' The screen as another program's dialog: preset keys, the search at once, the kinds that only a
+' caller asks for (235, 237, 337), and the kinds it refuses without their settings.
 Imports Xunit
 
 Public Class CallerTests

@@ -1,5 +1,5 @@
-' The criteria: picking a kind (J2), entering codes and dates (J4), the calendar (J5), the lookup
-' dialog (J6), the name drop-downs (J7), the lock month check (J14) and the label settings (J15).
+' The criteria: picking a kind, entering codes and dates, the calendar, the lookup dialog, the name
+' drop-downs, the lock month check and the label settings.
 Imports frmMASTER_GET
 Imports Xunit
 

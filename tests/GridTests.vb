@@ -1,5 +1,5 @@
-' The result grid: its keys and clicks (J8), the slip detail (J9), selecting a slip for the
-' caller (J10), cancel (J11) and exit (J12).
+' The result grid: its keys and clicks, the slip detail, selecting a slip for the caller, cancel and
+' exit.
 Imports frmDENP_DISP
 Imports Xunit
 

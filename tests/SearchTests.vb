@@ -1,5 +1,5 @@
-' Searching each kind of slip (job J3) and the rules the searches rest on: criteria ranges, kind
-' codes, the 2000-row confirmation, no rows, and a failing query (J16).
+' Searching each kind of slip and the rules the searches rest on: criteria ranges, kind codes, the
+' 2000-row confirmation, no rows, and a failing query.
 Imports Xunit
 
 Public Class SearchTests

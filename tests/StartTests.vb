@@ -1,4 +1,4 @@
-' Start, settings and exit of the screen (jobs J1, J12, J15, J16).
+' Start, settings and exit of the screen.
 Imports Xunit
 
 Public Class StartTests
