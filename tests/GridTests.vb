@@ -129,7 +129,11 @@ Public Class GridTests
                    Dim s As New Screen(0)
                    s.Form.glngIni担当者 = 42
                    s.Form.gstrIniCSV_WRITE_PATHLast = "CSV\last"
-                   s.Press(Keys.F1)
+                   s.Pick(2)
+                   s.Box("txtSDate_F").Focus()
+                   s.Box("txtSDate_F").Text = "20261345"
+                   ' The refused date is not said once the form has gone.
+                   Assert.Empty(Ui.Modal(Sub() s.Press(Keys.F1)))
                    Assert.False(s.Form.Visible)
                    Assert.False(s.Form.gblnOutFlag)
                    Dim settings As String = IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "INI", "COMMON.XML"))

@@ -42,12 +42,14 @@ Namespace NnsTextBox
         Public Property Nnsﾏｲﾅｽ As Boolean
 
         ' The check comes first so that the form's LostFocus handlers read the new NnsErrValue. A bad
-        ' value is said once the focus has moved on, and then the focus comes back to the box.
+        ' value is said once the focus has moved on, and then the focus comes back to the box; not
+        ' when the box has gone with its closed form, whose program must end.
         Protected Overrides Sub OnLostFocus(e As EventArgs)
             If NnsExitCheck AndAlso NnsExitCheckSh Then
                 NnsErrValue = Not IsValueGood()
                 If NnsErrValue Then
                     BeginInvoke(New MethodInvoker(Sub()
+                                                      If IsDisposed Then Return
                                                       MsgBox(NnsMsg)
                                                       Focus()
                                                   End Sub))
