@@ -634,6 +634,8 @@ Partial Public Class mFrmDENP_GET
     Private Sub subHead_Disp_その他()
         ' Both range boxes always get the same limits. MaxLength matches the digit count of
         ' NnsMaxValue: 999999 has 6 digits, 9999999999999 has 13.
+        Me.txtCond1_F.NnsMinValue = 0
+        Me.txtCond1_T.NnsMinValue = 0
         Select Case gintInDenpNo
             Case 32, 33, 37, 41, 237, 337
                 ' 2020.03.26 仕入 最大値 ９９９９９９ に変更
@@ -685,8 +687,8 @@ Partial Public Class mFrmDENP_GET
                 Me.lblCond1_T_Nm.Visible = False
                 Call subTna_SYORI()
             Case 81
-                ' Type 81 is the only case that sets a minimum, giving a one-digit range of 1 to
-                ' 2. The other cases do not set NnsMinValue.
+                ' Type 81 is the only case that raises the minimum, giving a one-digit range of 1
+                ' to 2. The other cases keep the minimum of 0 set above.
                 Me.txtCond1_F.NnsMinValue = 1
                 Me.txtCond1_T.NnsMinValue = 1
                 Me.txtCond1_F.NnsMaxValue = 2

@@ -40,6 +40,12 @@ Public Class CriteriaTests
                    Assert.Equal("得意先*:", s.Find(Of Label)("lblCond").Text)
                    Assert.Equal("9999999999999", s.Box("txtCond1_T").Text)
                    Assert.Equal("入金金額", s.Grid.ColumnHeaders(3, 1).Caption)
+
+                   ' 商品組替's minimum of 1 is not kept by the next kind: 仕入先 0 passes.
+                   s.Pick(13)
+                   s.Pick(2)
+                   Assert.Empty(s.Enter(s.Box("txtCond1_F"), "0"))
+                   Assert.False(s.Box("txtCond1_F").NnsErrValue)
                End Sub)
     End Sub
 
